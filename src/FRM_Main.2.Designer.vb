@@ -4,7 +4,7 @@ Partial Class FRM_Main
     Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PRITERIAInfoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TZAInfoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox

@@ -160,7 +160,7 @@ Module MOD_Communication
         ' Errors are ignored, for example when Frm_Main is not open, so status reporting never
         ' stops the caller.
         On Error Resume Next
-        Dim O_frm_Main As FRM_Main = My.Application.OpenForms("Frm_Main")
+        Dim O_frm_Main As FRM_Main = My.Application.OpenForms("FRM_Main")
 
         O_frm_Main.Invoke(New FRM_Main.setcallback_Conn(AddressOf O_frm_Main.updateframe), New Object() {LED, Status})
 
@@ -240,7 +240,7 @@ Module MOD_Communication
         On Error Resume Next
 
 
-        Dim O_frm_Main As FRM_Main = My.Application.OpenForms("Frm_Main")
+        Dim O_frm_Main As FRM_Main = My.Application.OpenForms("FRM_Main")
 
         Dim State As Integer
 
