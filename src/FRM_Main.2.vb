@@ -531,6 +531,15 @@ Partial Public Class FRM_Main
 
     End Sub
 
+    ''' <summary>
+    ''' With point values on, the point under the mouse is described in the current language.
+    ''' </summary>
+    Private Function MyPointValueEvent(ByVal sender As ZedGraph.ZedGraphControl, ByVal pane As ZedGraph.GraphPane, ByVal curve As ZedGraph.CurveItem, ByVal iPt As Integer) As String Handles zg1.PointValueEvent
+        Dim unit As String = " nW"
+        If Units = 1 Then unit = " dBm"
+        Return curve.Label.Text & graph_pointevent(language, Math.Round(curve.Points(iPt).Y, 2) & unit) & iPt
+    End Function
+
     Public Sub updatemeasure(ByVal Return_String As String)
         ' Each prefix is tested with its own If. Under the default binary string comparison "DE"
         ' does not also match "De", so each reply reaches at most one handler.

@@ -344,6 +344,8 @@ ERROR_TRAP:
             ' and upper wavelength, then one value per 10 nm including both ends. For 400 to
             ' 700 that is 300 / 10 + 4 = 34 lines. Any other count goes to the error message.
             If filter_max <> CInt((Filter_array(Filter_counter, 2) - Filter_array(Filter_counter, 1)) / 10) + 4 Then
+                ' The row was flagged in use when its name was read; a broken file leaves it free.
+                Filter_array(Filter_counter, 0) = 0
                 GoTo ERROR_TRAP
 
             End If

@@ -48,7 +48,8 @@ Partial Public Class FRM_Main
  End Sub
 
  Private Sub BeendenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeendenToolStripMenuItem.Click
-  End
+  ' Closing the window ends the threads (FRM_Main_FormClosing), which send "$T" and close the meter.
+  Me.Close()
  End Sub
 
  Private Sub DruckenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DruckenToolStripMenuItem.Click

@@ -10,6 +10,9 @@ Public Class Program
     Public Const Key As String = "HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150"
     Public Shared ReadOnly MeterFile As String = Path.Combine(Path.GetTempPath(), "opm150-test-meter.txt")
     Public Shared Main As FRM_Main
+    ''' <summary>What the window showed when it opened, and the English message texts 1 to 12.</summary>
+    Public Shared Shown As String()
+    Public Shared Messages(12) As String
 
     Public Shared Sub Meter(ByVal text As String)
         File.WriteAllText(MeterFile, text)
@@ -43,6 +46,29 @@ Public Class Program
                   End Function)
     End Function
 
+    ''' <summary>Light on the detector, no acquisition, no open message, autogain on, meter connected.</summary>
+    Public Shared Sub Reset()
+        Meter("1000")
+        OPM150.MOD_Timer.timer_active = False
+        Thread.Sleep(300)
+        CloseMessage()
+        WaitFor(Function() Main.ToolStripStatusLabel1.Text = CON_Status(Main.language, 6) AndAlso Main.Enabled AndAlso Main.EinzelsequenzToolStripMenuItem.Enabled, "the meter")
+        Ui(Sub() Main.AutogainToolStripMenuItem.PerformClick())
+    End Sub
+
+    Public Shared Sub WaitForMessage(ByVal code As Integer)
+        WaitFor(Function() Application.OpenForms("FRM_Dialog") IsNot Nothing AndAlso CType(Application.OpenForms("FRM_Dialog"), FRM_Dialog).DLG_txt.Text = Messages(code), "message " & code)
+    End Sub
+
+    ''' <summary>Starts Logger mode and waits for a reading near the expected power in nW.</summary>
+    Public Shared Sub WaitForPower(ByVal nW As Double)
+        Ui(Sub() Main.EinzelsequenzToolStripMenuItem.PerformClick())
+        WaitFor(Function()
+                    Dim points As ZedGraph.IPointList = Main.zg1.GraphPane.CurveList(0).Points
+                    Return points.Count > 2 AndAlso Math.Abs(points(points.Count - 1).Y - nW) < nW / 100
+                End Function, nW & " nW on the chart")
+    End Sub
+
     <OneTimeSetUp>
     Public Sub Start()
         Meter("1000")
@@ -63,6 +89,13 @@ Public Class Program
         Loop
         Main = CType(Application.OpenForms("FRM_Main"), FRM_Main)
         WaitFor(Function() Main.ToolStripStatusLabel1.Text = CON_Status("EN", 6), "the meter")
+        Shown = Ui(Function() {Main.ToolStripTextBox1.Text, Main.ToolStripTextBox2.Text, Main.DateiToolStripMenuItem.Text})
+        For code As Integer = 1 To 12
+            Messages(code) = Ui(Function()
+                                    ERROR_Messages("EN", code)
+                                    Return CloseMessage()
+                                End Function)
+        Next
     End Sub
 
     <OneTimeTearDown>

@@ -28,10 +28,8 @@ Public Class StartTests
 
     <Test>
     Public Sub LaterStartReadsTheStoredSettings()
-        Assert.AreEqual("0650", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
-        Assert.AreEqual("40", Program.Ui(Function() Program.Main.ToolStripTextBox2.Text))
+        Assert.AreEqual({"0650", "40", "&File"}, Program.Shown)
         Assert.AreEqual(4, Program.Main.average_samples)
         Assert.AreEqual(50, Program.Main.repeat_xwidth)
-        Assert.AreEqual("&File", Program.Ui(Function() Program.Main.DateiToolStripMenuItem.Text))
     End Sub
 End Class
