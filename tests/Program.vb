@@ -50,6 +50,8 @@ Public Class Program
     Public Shared Sub Reset()
         Meter("1000")
         OPM150.MOD_Timer.timer_active = False
+        If Main.lbl_powerdisplay.Visible Then Ui(Sub() Main.ToolStripButton5.PerformClick())
+        If Main.averaging_mode Then Ui(Sub() Main.ToolStripButton8.PerformClick())
         Thread.Sleep(300)
         CloseMessage()
         WaitFor(Function() Main.ToolStripStatusLabel1.Text = CON_Status(Main.language, 6) AndAlso Main.Enabled AndAlso Main.EinzelsequenzToolStripMenuItem.Enabled, "the meter")
