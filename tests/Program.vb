@@ -56,6 +56,7 @@ Public Class Program
         CloseMessage()
         WaitFor(Function() Main.ToolStripStatusLabel1.Text = CON_Status(Main.language, 6) AndAlso Main.Enabled AndAlso Main.EinzelsequenzToolStripMenuItem.Enabled, "the meter")
         Ui(Sub() Main.AutogainToolStripMenuItem.PerformClick())
+        Ui(Sub() Main.NoFilterToolStripMenuItem.PerformClick())
     End Sub
 
     Public Shared Sub WaitForMessage(ByVal code As Integer)
@@ -69,6 +70,24 @@ Public Class Program
                     Dim points As ZedGraph.IPointList = Main.zg1.GraphPane.CurveList(0).Points
                     Return points.Count > 2 AndAlso Math.Abs(points(points.Count - 1).Y - nW) < nW / 100
                 End Function, nW & " nW on the chart")
+    End Sub
+
+    ''' <summary>Starts an action that opens a file dialog and answers it as a user would: the file
+    ''' type (0 for the first), the file name, then Open or Save.</summary>
+    Public Shared Sub AnswerFileDialog(ByVal action As Action, ByVal fileName As String, Optional ByVal fileType As Integer = 0)
+        Dim done As IAsyncResult = Main.BeginInvoke(action)
+        Dim dialog As Form = Nothing
+        WaitFor(Function()
+                    dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(open) open.GetType().Name = "DialogForm")
+                    Return dialog IsNot Nothing
+                End Function, "the file dialog")
+        Ui(Sub()
+               For Each box As ComboBox In dialog.Controls.OfType(Of ComboBox)().Where(Function(control) control.GetType() Is GetType(ComboBox))
+                   If box.DropDownStyle = ComboBoxStyle.DropDownList Then box.SelectedIndex = fileType Else If fileName IsNot Nothing Then box.Text = fileName
+               Next
+               dialog.AcceptButton.PerformClick()
+           End Sub)
+        Main.EndInvoke(done)
     End Sub
 
     <OneTimeSetUp>
@@ -102,6 +121,6 @@ Public Class Program
 
     <OneTimeTearDown>
     Public Sub [Stop]()
-        Ui(Sub() Main.Close())
+        If Not Main.IsDisposed Then Ui(Sub() Main.Close())
     End Sub
 End Class

@@ -1,6 +1,7 @@
 Imports System.Diagnostics
 Imports System.Threading
 
+<Order(1)>
 Public Class StartTests
 
     <Test>
