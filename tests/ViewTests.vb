@@ -94,7 +94,7 @@ Public Class ViewTests
         Program.Meter("2500")
         Program.Ui(Sub() Program.Main.ToolStripButton6.PerformClick())
         Assert.AreEqual(200, OPM150.MOD_Timer.Interval)
-        Program.WaitFor(Function() Program.Main.lbl_powerdisplay.Text = "2.5µW", "2.5µW in the readout")
+        Program.WaitFor(Function() Program.Main.lbl_powerdisplay.Text = CStr(2.5) & "µW", "2.5µW in the readout")
         Assert.IsFalse(Program.Ui(Function() Program.Main.zg1.Visible))
         Program.Ui(Sub() Program.Main.ToolStripButton5.PerformClick())
         Assert.IsTrue(Program.Ui(Function() Program.Main.zg1.Visible And Not Program.Main.lbl_powerdisplay.Visible))
