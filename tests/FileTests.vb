@@ -13,10 +13,6 @@ Public Class FileTests
         Directory.CreateDirectory(Folder)
     End Sub
 
-    Private Shared Function Points() As IPointList
-        Return Program.Main.zg1.GraphPane.CurveList(0).Points
-    End Function
-
     ''' <summary>A filter file: name, lower and upper wavelength, one factor per 10 nm.</summary>
     Private Shared Function FilterFile(ByVal name As String, ByVal lower As Integer, ByVal upper As Integer, ByVal factor As String, Optional ByVal missing As Integer = 0) As String
         Dim lines As New List(Of String) From {name, CStr(lower), CStr(upper)}
@@ -76,7 +72,7 @@ Public Class FileTests
         Program.WaitForPower(1500)
         Program.Ui(Sub() Program.Main.StopToolStripMenuItem.PerformClick())
         Thread.Sleep(300)
-        Dim values As Double() = Program.Ui(Function() Enumerable.Range(0, Points().Count).Select(Function(i) Math.Round(Points()(i).Y, 2)).ToArray())
+        Dim values As Double() = Program.Ui(Function() Enumerable.Range(0, Program.Points().Count).Select(Function(i) Math.Round(Program.Points()(i).Y, 2)).ToArray())
 
         Dim tza As String = Path.Combine(Folder, "run.TZA")
         Program.AnswerFileDialog(Sub() Program.Main.SpeichernToolStripMenuItem.PerformClick(), tza)
@@ -96,7 +92,7 @@ Public Class FileTests
 
         Program.Ui(Sub() Program.Main.LöschenToolStripMenuItem.PerformClick())
         Program.AnswerFileDialog(Sub() Program.Main.ÖffnenToolStripButton.PerformClick(), tza)
-        Assert.AreEqual(values, Program.Ui(Function() Enumerable.Range(0, Points().Count).Select(Function(i) Points()(i).Y).ToArray()))
+        Assert.AreEqual(values, Program.Ui(Function() Enumerable.Range(0, Program.Points().Count).Select(Function(i) Program.Points()(i).Y).ToArray()))
         StringAssert.EndsWith("W", Program.Ui(Function() Program.Main.zg1.GraphPane.YAxis.Title.Text))
         Assert.Greater(Program.Ui(Function() Program.Main.zg1.GraphPane.XAxis.Scale.Max), CDbl(values.Length))
 

@@ -63,12 +63,17 @@ Public Class Program
         WaitFor(Function() Application.OpenForms("FRM_Dialog") IsNot Nothing AndAlso CType(Application.OpenForms("FRM_Dialog"), FRM_Dialog).DLG_txt.Text = Messages(code), "message " & code)
     End Sub
 
+    ''' <summary>The chart's points; read them on the window's thread.</summary>
+    Public Shared Function Points() As ZedGraph.IPointList
+        Return Main.zg1.GraphPane.CurveList(0).Points
+    End Function
+
     ''' <summary>Starts Logger mode and waits for a reading near the expected power in nW.</summary>
     Public Shared Sub WaitForPower(ByVal nW As Double)
         Ui(Sub() Main.EinzelsequenzToolStripMenuItem.PerformClick())
         WaitFor(Function()
-                    Dim points As ZedGraph.IPointList = Main.zg1.GraphPane.CurveList(0).Points
-                    Return points.Count > 2 AndAlso Math.Abs(points(points.Count - 1).Y - nW) < nW / 100
+                    Dim chart As ZedGraph.IPointList = Points()
+                    Return chart.Count > 2 AndAlso Math.Abs(chart(chart.Count - 1).Y - nW) < nW / 100
                 End Function, nW & " nW on the chart")
     End Sub
 

@@ -12,10 +12,6 @@ Public Class ViewTests
         Program.Reset()
     End Sub
 
-    Private Shared Function Points() As IPointList
-        Return Program.Main.zg1.GraphPane.CurveList(0).Points
-    End Function
-
     Private Shared Function Axis() As Scale
         Return Program.Main.zg1.GraphPane.XAxis.Scale
     End Function
@@ -50,19 +46,19 @@ Public Class ViewTests
     <Test>
     Public Sub ScrollRepeatStopAndClear()
         Program.Ui(Sub() Program.Main.ScrollModeToolStripMenuItem.PerformClick())
-        Program.WaitFor(Function() Points().Count > 60, "scrolling past the graph width")
+        Program.WaitFor(Function() Program.Points().Count > 60, "scrolling past the graph width")
         Program.Ui(Sub() Program.Main.StopToolStripMenuItem.PerformClick())
-        Program.Ui(Sub() Assert.AreEqual(Points().Count - 1, Axis().Max - Axis().Min + Axis().Min, 0.001))
+        Program.Ui(Sub() Assert.AreEqual(Program.Points().Count - 1, Axis().Max, 0.001))
         Assert.AreEqual(50.0, Program.Ui(Function() Axis().Max - Axis().Min))
         Thread.Sleep(300)
-        Dim stopped As Integer = Program.Ui(Function() Points().Count)
+        Dim stopped As Integer = Program.Ui(Function() Program.Points().Count)
         Thread.Sleep(300)
-        Assert.AreEqual(stopped, Program.Ui(Function() Points().Count), "Stop halts")
+        Assert.AreEqual(stopped, Program.Ui(Function() Program.Points().Count), "Stop halts")
         Program.Ui(Sub() Program.Main.ToolStripButton3.PerformClick())
-        Assert.AreEqual(0, Program.Ui(Function() Points().Count), "Clear empties")
+        Assert.AreEqual(0, Program.Ui(Function() Program.Points().Count), "Clear empties")
         Program.Ui(Sub() Program.Main.WiederholuToolStripMenuItem.PerformClick())
-        Program.WaitFor(Function() Points().Count >= 45, "a full repeat width")
-        Program.WaitFor(Function() Points().Count < 10, "the repeat clear")
+        Program.WaitFor(Function() Program.Points().Count >= 45, "a full repeat width")
+        Program.WaitFor(Function() Program.Points().Count < 10, "the repeat clear")
         Assert.AreEqual(50.0, Program.Ui(Function() Axis().Max))
     End Sub
 
@@ -108,8 +104,8 @@ Public Class ViewTests
         Assert.IsTrue(Program.Main.averaging_mode)
         Program.WaitFor(Function() OPM150.MOD_Communication.acquisition_init = Program.Main.average_samples, "averaging over the stored samples")
         Program.Meter("2000")
-        Program.WaitFor(Function() Points()(Points().Count - 1).Y > 1100 And Points()(Points().Count - 1).Y < 1900, "an averaged step")
-        Program.WaitFor(Function() Math.Abs(Points()(Points().Count - 1).Y - 2000) < 20, "the new power")
+        Program.WaitFor(Function() Program.Points()(Program.Points().Count - 1).Y > 1100 And Program.Points()(Program.Points().Count - 1).Y < 1900, "an averaged step")
+        Program.WaitFor(Function() Math.Abs(Program.Points()(Program.Points().Count - 1).Y - 2000) < 20, "the new power")
         Program.Ui(Sub() Program.Main.ToolStripButton8.PerformClick())
         Assert.IsFalse(Program.Main.averaging_mode)
     End Sub
@@ -164,7 +160,7 @@ Public Class ViewTests
                        End Sub)
             Assert.AreEqual(choice(1), Registry.GetValue(Program.Key, "language", ""))
             Assert.AreEqual(choice.Skip(2).ToArray(), Program.Ui(Function() New Object() {Program.Main.DateiToolStripMenuItem.Text, Program.Main.ToolStripStatusLabel1.Text, OPM150.My.MyProject.Forms.FRM_Info.Lbl_Device.Text}))
-            StringAssert.EndsWith(" x ", Program.Ui(Function() Program.Main.ToolStripStatusLabel2.Text).Substring(0, Program.Ui(Function() Program.Main.ToolStripStatusLabel2.Text.LastIndexOf("x") + 2)))
+            StringAssert.Contains("= x ", Program.Ui(Function() Program.Main.ToolStripStatusLabel2.Text), "the gain is kept")
         Next
         Program.Ui(Sub() Program.Main.language = "DE")
         Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "1500")
@@ -177,7 +173,7 @@ Public Class ViewTests
     Public Sub ChartMenuHasTheProgramsItemsAndShowsPointValues()
         Program.Ui(Sub() Program.Main.LöschenToolStripMenuItem.PerformClick())
         Program.WaitForPower(1000)
-        Program.WaitFor(Function() Points().Count >= 30, "30 points")
+        Program.WaitFor(Function() Program.Points().Count >= 30, "30 points")
         Program.Meter("2000")
         Program.WaitForPower(2000)
         Program.Ui(Sub() Program.Main.StopToolStripMenuItem.PerformClick())
@@ -198,16 +194,16 @@ Public Class ViewTests
         ClickChartMenu("show_val")
         ClickChartMenu("Begin_zero")
         Assert.IsTrue(Program.Main.begin_zero)
-        Dim middle As Integer = Program.Ui(Function() Points().Count \ 2)
+        Dim middle As Integer = Program.Ui(Function() Program.Points().Count \ 2)
         Dim tip As String = Program.Ui(Function()
                                            Dim chart As ZedGraphControl = Program.Main.zg1
                                            chart.Refresh()
-                                           Dim at As PointF = chart.GraphPane.GeneralTransform(middle, Points()(middle).Y, CoordType.AxisXYScale)
+                                           Dim at As PointF = chart.GraphPane.GeneralTransform(middle, Program.Points()(middle).Y, CoordType.AxisXYScale)
                                            Raise(chart, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, CInt(at.X), CInt(at.Y), 0))
                                            Dim tooltip As ToolTip = CType(GetType(ZedGraphControl).GetField("pointToolTip", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(chart), ToolTip)
                                            Return tooltip.GetToolTip(chart)
                                        End Function)
-        Assert.AreEqual("Channel 1" & graph_pointevent("EN", Math.Round(Program.Ui(Function() Points()(middle).Y), 2) & " nW") & middle, tip)
+        Assert.AreEqual("Channel 1" & graph_pointevent("EN", Math.Round(Program.Ui(Function() Program.Points()(middle).Y), 2) & " nW") & middle, tip)
         ClickChartMenu("Begin_zero")
         Assert.IsFalse(Program.Main.begin_zero)
     End Sub
