@@ -206,6 +206,16 @@ Public Class ViewTests
         Assert.AreEqual("Channel 1" & graph_pointevent("EN", Math.Round(Program.Ui(Function() Program.Points()(middle).Y), 2) & " nW") & middle, tip)
         ClickChartMenu("Begin_zero")
         Assert.IsFalse(Program.Main.begin_zero)
+
+        Dim graph As ZedGraphControl = Program.Main.zg1
+        Dim shown As Double = Program.Ui(Function() Axis().Max - Axis().Min)
+        Dim frame As RectangleF = Program.Ui(Function() graph.GraphPane.Chart.Rect)
+        Raise(graph, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, CInt(frame.Left + frame.Width / 4), CInt(frame.Top + frame.Height / 4), 0))
+        Raise(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, CInt(frame.Left + frame.Width / 2), CInt(frame.Top + frame.Height / 2), 0))
+        Raise(graph, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, CInt(frame.Left + frame.Width / 2), CInt(frame.Top + frame.Height / 2), 0))
+        Assert.Less(Program.Ui(Function() Axis().Max - Axis().Min), shown / 2, "a drag zoom narrows the chart")
+        ClickChartMenu("undo_all")
+        Assert.AreEqual(shown, Program.Ui(Function() Axis().Max - Axis().Min))
     End Sub
 
     <Test>

@@ -1,9 +1,10 @@
 #!/bin/bash
-# Builds the meter and kernel32 stand-ins, the program and its tests, and runs the tests under Xvfb.
+# Builds the meter, kernel32 and gdi32 stand-ins, the program and its tests, and runs the tests under Xvfb.
 set -e
 cd "$(dirname "$0")/.."
 gcc -shared -fPIC -O2 -o stubs/libftd2xx.so stubs/ftd2xx.c -lpthread
 gcc -shared -fPIC -O2 -o stubs/libkernel32.so stubs/kernel32.c
+gcc -shared -fPIC -O2 -o stubs/libgdi32.so stubs/gdi32.c
 dotnet build tests/OPM150.Tests.vbproj -c Release -nologo -v q
 export MONO_IOMAP=all
 status=0
