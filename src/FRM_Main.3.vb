@@ -329,10 +329,10 @@ ERROR_TRAP:
 
                 If filter_max = 0 Then
                     filter_name = input_string
-                    ' Column 0 of a row is its in-use flag, and it is set as soon as the name
-                    ' line is read. Columns 1 and 2 hold the lower and upper wavelength, and
-                    ' from column 3 on the correction values.
-                    Filter_array(Filter_counter, filter_max) = 1
+                    ' Column 0 of a row is its in-use flag; it stays 0 until the whole file is
+                    ' read (Select Case below), so a broken file leaves the row free. Columns 1
+                    ' and 2 hold the lower and upper wavelength, and from column 3 on the
+                    ' correction values.
                 Else
                     Filter_array(Filter_counter, filter_max) = double_parser(input_string)
                 End If
@@ -344,8 +344,6 @@ ERROR_TRAP:
             ' and upper wavelength, then one value per 10 nm including both ends. For 400 to
             ' 700 that is 300 / 10 + 4 = 34 lines. Any other count goes to the error message.
             If filter_max <> CInt((Filter_array(Filter_counter, 2) - Filter_array(Filter_counter, 1)) / 10) + 4 Then
-                ' The row was flagged in use when its name was read; a broken file leaves it free.
-                Filter_array(Filter_counter, 0) = 0
                 GoTo ERROR_TRAP
 
             End If

@@ -38,6 +38,12 @@ Public Class FileTests
 
         LoadFilter(FilterFile("Broken", 600, 700, "0.5", 1))
         Assert.AreEqual(Program.Messages(2), Program.CloseMessage())
+        Dim unreadable As String = FilterFile("Unreadable", 600, 700, "0.5", 1)
+        File.AppendAllText(unreadable, "abc")
+        LoadFilter(unreadable)
+        Assert.AreEqual(Program.Messages(2), Program.CloseMessage())
+        Program.Ui(Sub() Program.Main.LöschenToolStripMenuItem.PerformClick())
+        Program.WaitForPower(2000)
         LoadFilter(FilterFile("Grey25", 500, 680, "0.25"))
         Assert.AreEqual({600, 680}, {Program.Main.min_wavelength, Program.Main.max_wavelength})
         StringAssert.EndsWith("Grey50 + Grey25 ", Program.Ui(Function() Program.Main.ToolStripStatusLabel3.Text))
