@@ -1,9 +1,14 @@
 Imports ZedGraph
 Public Class FRM_MScale
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
+        ' Text that is no number, such as "." or "1..2", leaves the axis unchanged, as empty
+        ' fields do, but the form still closes.
+        On Error GoTo CLOSE_FORM
         If Txt_MScale_Max.Text > "" And Txt_MScale_Min.Text > "" Then
-            Dim Max As Double = Convert.ToDouble(Txt_MScale_Max.Text)
-            Dim Min As Double = Convert.ToDouble(Txt_MScale_Min.Text)
+            ' double_parser reads the "." that the key filter lets through under any regional
+            ' setting.
+            Dim Max As Double = FRM_Main.double_parser(Txt_MScale_Max.Text)
+            Dim Min As Double = FRM_Main.double_parser(Txt_MScale_Min.Text)
 
             ' Equal limits leave the axis unchanged, but the form still closes.
             If Max <> Min Then
@@ -26,6 +31,7 @@ Public Class FRM_MScale
             End If
 
         End If
+CLOSE_FORM:
         Me.Close()
     End Sub
 

@@ -399,9 +399,10 @@ Private Sub ToolStripTextBox1_KeyPress(ByVal sender As Object, ByVal e As System
 
 
 Public  Sub ToolStripTextBox1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.Leave
-  ' Each assignment to Text raises TextChanged, which may send and store the clamped value.
-  If CInt(ToolStripTextBox1.Text) < min_wavelength Then ToolStripTextBox1.Text = min_wavelength : ERROR_Messages(language, 7)
-  If CInt(ToolStripTextBox1.Text) > max_wavelength Then ToolStripTextBox1.Text = max_wavelength : ERROR_Messages(language, 8)
+  ' Each assignment to Text raises TextChanged, which may send and store the clamped value. An
+  ' empty box counts as below the lower limit, and an upper limit of 0 disables its check.
+  If ToolStripTextBox1.Text = "" OrElse CInt(ToolStripTextBox1.Text) < min_wavelength Then ToolStripTextBox1.Text = min_wavelength : ERROR_Messages(language, 7)
+  If CInt(ToolStripTextBox1.Text) > max_wavelength And max_wavelength > 0 Then ToolStripTextBox1.Text = max_wavelength : ERROR_Messages(language, 8)
 
   ' Example: 1555 gives 155.5, rounded away from zero to 156, so 1560 is written.
   If Len(ToolStripTextBox1.Text) >= 3 Then ToolStripTextBox1.Text = Math.Round(CInt(ToolStripTextBox1.Text) / 10, 0, MidpointRounding.AwayFromZero) * 10   ''Round off to nearest 10

@@ -204,15 +204,19 @@ INITIALIZE:
 
 
     Private Sub txt_set_average_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_set_average.LostFocus
+        On Error GoTo INITIALIZE
 
-        ' Averaging needs at least 2 samples, so an empty field or any value of 1 or less becomes
-        ' "2".
+        ' Averaging needs at least 2 samples, so an empty field, text that cannot be converted or
+        ' any value of 1 or less becomes "2".
         If txt_set_average.Text = "" Then
             txt_set_average.Text = "2"
         ElseIf CInt(txt_set_average.Text) <= 1 Then
             txt_set_average.Text = "2"
         End If
+        Exit Sub
 
+INITIALIZE:
+        txt_set_average.Text = "2"
     End Sub
 
 

@@ -276,7 +276,7 @@ Module MOD_Communication
                     one_byte = Space(1)
 
                     '8 Bit Lesen
-                    FT_Status = FT_Read_String(FT_Handle, one_byte, 1, BytesReturned)
+                    State = FT_Read_String(FT_Handle, one_byte, 1, BytesReturned)
 
                     If State = FT_OK Then
                         ' An empty read or a 0xFF byte ends the line early, and the partial buffer

@@ -69,7 +69,22 @@ Public Class MeterTests
         Assert.AreEqual(Program.Messages(7), Program.CloseMessage())
         Assert.AreEqual("0400", Registry.GetValue(Program.Key, "Lambda", ""))
         Program.WaitForPower(1000)
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "0650")
+        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "")
+        Press(ChrW(13))
+        Assert.AreEqual(Program.Messages(7), Program.CloseMessage(), "an empty box is raised to the lower limit")
+        Assert.AreEqual("0400", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
+        Dim detector As Integer = Program.Main.max_wavelength_Detector
+        Program.Ui(Sub()
+                       Program.Main.ToolStripTextBox1.Text = "0650"
+                       Program.Main.max_wavelength_Detector = 0
+                       Program.Main.check_minmax_wavelenth()
+                   End Sub)
+        Assert.IsNull(Program.CloseMessage(), "an upper limit of 0 is no limit")
+        Assert.AreEqual("0650", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
+        Program.Ui(Sub()
+                       Program.Main.max_wavelength_Detector = detector
+                       Program.Main.check_minmax_wavelenth()
+                   End Sub)
     End Sub
 
     <Test>

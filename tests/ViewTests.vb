@@ -120,6 +120,9 @@ Public Class ViewTests
         Program.Ui(Sub() form.txt_set_average.Text = "1")
         Raise(form.txt_set_average, "OnLostFocus", EventArgs.Empty)
         Assert.AreEqual({"10", "2"}, Program.Ui(Function() {form.Txt_repeat_xwidth.Text, form.txt_set_average.Text}))
+        Program.Ui(Sub() form.txt_set_average.Text = ".")
+        Raise(form.txt_set_average, "OnLostFocus", EventArgs.Empty)
+        Assert.AreEqual("2", Program.Ui(Function() form.txt_set_average.Text))
         Program.Ui(Sub() form.BTN_Set_Cancel.PerformClick())
         Assert.AreEqual({50, 4}, {Program.Main.repeat_xwidth, Program.Main.average_samples}, "Cancel keeps the old values")
         Assert.IsTrue(Program.Ui(Function() Program.Main.Enabled))
@@ -220,17 +223,31 @@ Public Class ViewTests
 
     <Test>
     Public Sub ManualScaleFixesTheYAxis()
+        Dim scale As Scale = Program.Main.zg1.GraphPane.YAxis.Scale
+        Dim shown As Double() = Program.Ui(Function() {scale.Min, scale.Max})
         ClickChartMenu("Manuscale")
         Dim form As FRM_MScale = Program.Ui(Function() OPM150.My.MyProject.Forms.FRM_MScale)
-        Assert.IsFalse(Program.Ui(Function() Program.Main.Enabled))
         Program.Ui(Sub()
-                       form.Txt_MScale_Min.Text = "5"
-                       form.Txt_MScale_Max.Text = "2"
-                       form.Combo_MScale.SelectedIndex = 1
+                       form.Txt_MScale_Min.Text = "."
+                       form.Txt_MScale_Max.Text = "1..2"
                    End Sub)
         Raise(form.Txt_MScale_Max, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-        Dim scale As Scale = Program.Main.zg1.GraphPane.YAxis.Scale
-        Assert.AreEqual({2000.0, 5000.0}, Program.Ui(Function() {scale.Min, scale.Max}))
+        Assert.AreEqual(shown, Program.Ui(Function() {scale.Min, scale.Max}), "text that is no number leaves the axis")
+        Assert.IsTrue(Program.Ui(Function() Program.Main.Enabled And form.IsDisposed))
+
+        ClickChartMenu("Manuscale")
+        form = Program.Ui(Function() OPM150.My.MyProject.Forms.FRM_MScale)
+        Assert.IsFalse(Program.Ui(Function() Program.Main.Enabled))
+        Program.Ui(Sub()
+                       Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+                       Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                       form.Txt_MScale_Min.Text = "5"
+                       form.Txt_MScale_Max.Text = "2.5"
+                       form.Combo_MScale.SelectedIndex = 1
+                       Raise(form.Txt_MScale_Max, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                       Thread.CurrentThread.CurrentCulture = culture
+                   End Sub)
+        Assert.AreEqual({2500.0, 5000.0}, Program.Ui(Function() {scale.Min, scale.Max}), "the decimal point under German settings")
         Assert.IsTrue(Program.Ui(Function() Program.Main.Enabled And Program.Main.context_menue_manuellscale And Not Program.Main.context_menue_autoscale))
         ClickChartMenu("Autoscale")
         Assert.IsTrue(Program.Main.context_menue_autoscale)
