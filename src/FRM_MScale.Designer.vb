@@ -62,6 +62,7 @@ Partial Class FRM_MScale
         '
         'Combo_MScale
         '
+        Me.Combo_MScale.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.Combo_MScale.FormattingEnabled = True
         Me.Combo_MScale.Items.AddRange(New Object() {"nW", "µW", "mW"})
         Me.Combo_MScale.Location = New System.Drawing.Point(151, 17)

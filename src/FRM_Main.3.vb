@@ -262,7 +262,8 @@ ERROR_TRAP:
                             zg1.GraphPane.YAxis.Title.Text = Microsoft.VisualBasic.Left(zg1.GraphPane.YAxis.Title.Text, Microsoft.VisualBasic.Len(zg1.GraphPane.YAxis.Title.Text) - 2) & "kW"
                     End Select
                 Else
-                    zg1.GraphPane.YAxis.Title.Text = Microsoft.VisualBasic.Left(zg1.GraphPane.YAxis.Title.Text, Microsoft.VisualBasic.Len(zg1.GraphPane.YAxis.Title.Text) - 2) & "dBm"
+                    ' As in redraw_graph, the dBm title is the unit alone.
+                    zg1.GraphPane.YAxis.Title.Text = "dBm"
                 End If
 
                 zg1.Invalidate()
@@ -274,6 +275,7 @@ ERROR_TRAP:
         Exit Sub
 
 ERROR_TRAP:
+        If Not sr Is Nothing Then sr.Close()
         Call ERROR_Messages(language, 2)
 
     End Sub
@@ -410,6 +412,7 @@ ERROR_TRAP:
         Exit Sub
 
 ERROR_TRAP:
+        If Not sr Is Nothing Then sr.Close()
         Call ERROR_Messages(language, 2)
         Exit Sub
     End Sub

@@ -77,6 +77,7 @@ Module MOD_Communication
                             Status = 1
                             LED = 1
                             CloseDevice()
+                            FT_Status = FT_IO_ERROR
                         End If
                     End If
 
@@ -86,6 +87,7 @@ Module MOD_Communication
                             Status = 2
                             LED = 1
                             CloseDevice()
+                            FT_Status = FT_IO_ERROR
                         End If
                     End If
 
@@ -95,6 +97,7 @@ Module MOD_Communication
                             Status = 3
                             LED = 1
                             CloseDevice()
+                            FT_Status = FT_IO_ERROR
                         End If
                     End If
 
@@ -104,6 +107,7 @@ Module MOD_Communication
                             Status = 4
                             LED = 1
                             CloseDevice()
+                            FT_Status = FT_IO_ERROR
                         End If
                     End If
 
@@ -114,6 +118,7 @@ Module MOD_Communication
                             Status = 5
                             LED = 1
                             CloseDevice()
+                            FT_Status = FT_IO_ERROR
                         End If
                     End If
 
@@ -207,6 +212,8 @@ Module MOD_Communication
         If State <> FT_OK Then
             Status = 8
             LED = 1
+            ' The failed handle is closed before OpenDevice opens a new one.
+            FT_Close(FT_Handle)
             ERR_Status = True
             Status_return(LED, Status)
         End If
@@ -520,13 +527,13 @@ Module MOD_Communication
             End If
 
             ' dezimal is the count of integer digits of the nW value. For 12345 nW, Log10 is about
-            ' 4.09, giving 5, which is shown as 12.35µW. Zero or negative power gives 0 and is
-            ' shown in nW.
+            ' 4.09, giving 5, which is shown as 12.35µW. Zero or negative power gives 0, and below
+            ' 0.1 nW the count is negative; both are shown in nW.
             dezimal = CInt(Math.Floor(dezimalsystem) + 1)
 
             If FRM_Main.Units = 0 Then
                 Select Case dezimal
-                    Case 0, 1, 2, 3
+                    Case Is <= 3
                         device_power_temp = device_power
                         measure_unit = "nW"
                     Case 4, 5, 6
@@ -539,7 +546,7 @@ Module MOD_Communication
                         device_power_temp = device_power / 1000000000
                         measure_unit = "W"
                     Case 13, 14, 15
-                        device_power_temp = device_power / 1000000000
+                        device_power_temp = device_power / 1000000000000
                         measure_unit = "kW"
                 End Select
             Else

@@ -12,8 +12,8 @@ Module MOD_Glob_language
     ''' the module is first used, and the same instance is shared by every control it is assigned
     ''' to, so no single form may dispose it.
     ''' </summary>
-    Private EU_Font_grp As Font = New Font("Thoma", 8, FontStyle.Regular)
-    Private EU_Font As String = "Thoma"
+    Private EU_Font_grp As Font = New Font("Tahoma", 8, FontStyle.Regular)
+    Private EU_Font As String = "Tahoma"
 
     ''' <summary>
     ''' This is the Chinese counterpart of the pair above, and the same rule holds. Its size is 10
@@ -76,7 +76,7 @@ Module MOD_Glob_language
                 FRM_Main.ExportierenToolStripMenuItem.Text = "&Exportieren"
                 FRM_Main.DruckenToolStripMenuItem.Text = "&Drucken"
                 FRM_Main.DruckvorschauToolStripMenuItem.Text = "Seite ein&richten"
-                FRM_Main.SeitenansichtToolStripMenuItem.Text = "&Seitenansicht"
+                FRM_Main.SeitenansichtToolStripMenuItem.Text = "Seiten&ansicht"
                 FRM_Main.BeendenToolStripMenuItem.Text = "&Beenden"
                 FRM_Main.BearbeitenToolStripMenuItem.Text = "&Bearbeiten"
                 FRM_Main.KopierenToolStripMenuItem.Text = "&Kopieren"
@@ -241,7 +241,7 @@ Module MOD_Glob_language
                 FRM_Main.ToolStripButton1.Font = EU_Font_grp
 
                 FRM_Main.DateiToolStripMenuItem.Text = "&File"
-                FRM_Main.ÖffnenToolStripMenuItem.Text = "O&pen"
+                FRM_Main.ÖffnenToolStripMenuItem.Text = "&Open"
                 FRM_Main.SpeichernToolStripMenuItem.Text = "&Save"
                 FRM_Main.SpeichernunterToolStripMenuItem.Text = "Save &as"
                 FRM_Main.ExportierenToolStripMenuItem.Text = "&Export"
@@ -360,16 +360,16 @@ Module MOD_Glob_language
                 FRM_Preferences.Lbl_LCD_samplerate.Text = "Sampling rate"
                 FRM_Preferences.Lbl_LCD_Timeunit.Text = "ms"
 
-                FRM_Preferences.Group_Glob_language.Text = "Glob_language"
-                FRM_Preferences.Lbl_Glob_language_Glob_language.Text = "Glob_language"
+                FRM_Preferences.Group_Glob_language.Text = "Language"
+                FRM_Preferences.Lbl_Glob_language_Glob_language.Text = "Language"
 
                 FRM_Preferences.Group_Averaging.Text = "Averaging"
                 FRM_Preferences.Lbl_Average.Text = "Number of samples to average"
 
                 FRM_Preferences.BTN_set_OK.Text = "OK"
                 FRM_Preferences.BTN_Set_Cancel.Text = "Cancel"
-                FRM_Preferences.Pref_Radio_unit_dBm.Text = "Glob_Units in dBm"
-                FRM_Preferences.Pref_Radio_unit_W.Text = "Glob_Units in W"
+                FRM_Preferences.Pref_Radio_unit_dBm.Text = "Units in dBm"
+                FRM_Preferences.Pref_Radio_unit_W.Text = "Units in W"
 
             End If
 
@@ -541,8 +541,8 @@ Module MOD_Glob_language
 
                 FRM_Preferences.BTN_set_OK.Text = "确定"
                 FRM_Preferences.BTN_Set_Cancel.Text = "取消"
-                FRM_Preferences.Pref_Radio_unit_dBm.Text = "Glob_Units in dBm"
-                FRM_Preferences.Pref_Radio_unit_W.Text = "Glob_Units in W"
+                FRM_Preferences.Pref_Radio_unit_dBm.Text = "单位:dBM"
+                FRM_Preferences.Pref_Radio_unit_W.Text = "单位:W"
 
             End If
 
@@ -651,7 +651,7 @@ Module MOD_Glob_language
                 Case 11
                     ERROR_text = "功率超出测量范围, 请选用衰减片."
                 Case 12
-                    ERROR_text = "USB 接口供电不足,请注意应选用主动式USB接口,被动式或未供电的USB接口无法使OPM150工作!"""
+                    ERROR_text = "USB 接口供电不足,请注意应选用主动式USB接口,被动式或未供电的USB接口无法使OPM150工作!"
             End Select
 
         End If

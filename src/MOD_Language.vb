@@ -6,13 +6,13 @@
 Module MOD_Language
 
     'used fonts
-    Dim EU_Font_grp As New Drawing.Font("Thoma", 8, FontStyle.Regular)
+    Dim EU_Font_grp As New Drawing.Font("Tahoma", 8, FontStyle.Regular)
     ''' <summary>
     ''' Each string family name is used for the graph titles and belongs with the Drawing.Font
     ''' beside it, so graph titles and strips use the same face. If a family is not installed, the
     ''' Font constructor substitutes a default family instead of throwing.
     ''' </summary>
-    Dim EU_Font As String = "Thoma"
+    Dim EU_Font As String = "Tahoma"
 
     ''' <summary>
     ''' The Chinese font is created at size 10, not 8, so Chinese captions are larger than the
@@ -75,7 +75,7 @@ Module MOD_Language
                 FRM_Main.ExportierenToolStripMenuItem.Text = "&Exportieren"
                 FRM_Main.DruckenToolStripMenuItem.Text = "&Drucken"
                 FRM_Main.DruckvorschauToolStripMenuItem.Text = "Seite ein&richten"
-                FRM_Main.SeitenansichtToolStripMenuItem.Text = "&Seitenansicht"
+                FRM_Main.SeitenansichtToolStripMenuItem.Text = "Seiten&ansicht"
                 FRM_Main.BeendenToolStripMenuItem.Text = "&Beenden"
                 FRM_Main.BearbeitenToolStripMenuItem.Text = "&Bearbeiten"
                 FRM_Main.KopierenToolStripMenuItem.Text = "&Kopieren"
@@ -242,7 +242,7 @@ Module MOD_Language
 
                 'main menue
                 FRM_Main.DateiToolStripMenuItem.Text = "&File"
-                FRM_Main.ÖffnenToolStripMenuItem.Text = "O&pen"
+                FRM_Main.ÖffnenToolStripMenuItem.Text = "&Open"
                 FRM_Main.SpeichernToolStripMenuItem.Text = "&Save"
                 FRM_Main.SpeichernunterToolStripMenuItem.Text = "Save &as"
                 FRM_Main.ExportierenToolStripMenuItem.Text = "&Export"
@@ -657,7 +657,7 @@ Module MOD_Language
                 Case 11
                     ERROR_Message = "功率超出测量范围, 请选用衰减片."
                 Case 12
-                    ERROR_Message = "USB 接口供电不足,请注意应选用主动式USB接口,被动式或未供电的USB接口无法使OPM150工作!"""
+                    ERROR_Message = "USB 接口供电不足,请注意应选用主动式USB接口,被动式或未供电的USB接口无法使OPM150工作!"
 
 
             End Select
