@@ -42,10 +42,10 @@ Partial Public Class FRM_Main
 
         End If
 
-        ' Setting ToolStripTextBox1.Text below would raise TextChanged while the settings are
+        ' Setting WavelengthToolStripTextBox.Text below would raise TextChanged while the settings are
         ' still loading, so the handler is detached here and attached again once all values are
         ' read.
-        RemoveHandler ToolStripTextBox1.TextChanged, New System.EventHandler(AddressOf ToolStripTextBox1_TextChanged)
+        RemoveHandler WavelengthToolStripTextBox.TextChanged, New System.EventHandler(AddressOf WavelengthToolStripTextBox_TextChanged)
         ' The registry strings are converted implicitly to Integer and Boolean. A value that
         ' cannot be converted throws InvalidCastException, and Load stops there.
         repeat_xwidth = My.Computer.Registry.GetValue( _
@@ -57,7 +57,7 @@ Partial Public Class FRM_Main
         begin_zero = My.Computer.Registry.GetValue( _
         "HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "beginn_zero", "false")
 
-        ToolStripTextBox1.Text = My.Computer.Registry.GetValue( _
+        WavelengthToolStripTextBox.Text = My.Computer.Registry.GetValue( _
             "HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "Lambda", "500")
 
         delay_display = My.Computer.Registry.GetValue( _
@@ -78,14 +78,14 @@ Partial Public Class FRM_Main
 
         End If
 
-        AddHandler ToolStripTextBox1.TextChanged, New System.EventHandler(AddressOf ToolStripTextBox1_TextChanged)
+        AddHandler WavelengthToolStripTextBox.TextChanged, New System.EventHandler(AddressOf WavelengthToolStripTextBox_TextChanged)
 
         CreateGraph(zg1)
         SetSize_Graph()
         language_change(language, "MAIN")
 
-        ToolStripStatusLabel1.Text = CON_Status(language, 0)
-        ToolStripTextBox2.Text = time_delay
+        ConnectionToolStripStatusLabel.Text = CON_Status(language, 0)
+        SamplingPeriodToolStripTextBox.Text = time_delay
 
         AutogainToolStripMenuItem.Checked = True
         grey_out(0)
@@ -566,16 +566,16 @@ Partial Public Class FRM_Main
     End Sub
 
     Public Sub updateframe(ByVal LED As Integer, ByVal status As Integer)
-        ToolStripStatusLabel1.Text = CON_Status(language, status)
+        ConnectionToolStripStatusLabel.Text = CON_Status(language, status)
         Device_Comm_Status = status
         ' Only LED 1 and 2 change the icon and the enabled controls. Any other value updates just
         ' the status text and Device_Comm_Status.
         If LED = 1 Then 'red
-            ToolStripStatusLabel1.Image = My.Resources.LedRed
+            ConnectionToolStripStatusLabel.Image = My.Resources.LedRed
             grey_out(0)
         End If
         If LED = 2 Then ' green
-            ToolStripStatusLabel1.Image = My.Resources.LedGreen
+            ConnectionToolStripStatusLabel.Image = My.Resources.LedGreen
             grey_out(1)
         End If
 

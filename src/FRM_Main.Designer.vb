@@ -16,28 +16,28 @@ Partial Class FRM_Main
         Me.toolStripSeparator = New System.Windows.Forms.ToolStripSeparator
         Me.KopierenToolStripButton = New System.Windows.Forms.ToolStripButton
         Me.toolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton7 = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton3 = New System.Windows.Forms.ToolStripButton
+        Me.LoggerModeToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.RepeatModeToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.ScrollModeToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.StopToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.ClearGraphToolStripButton = New System.Windows.Forms.ToolStripButton
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel
-        Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripTextBox
-        Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel
+        Me.WavelengthToolStripLabel = New System.Windows.Forms.ToolStripLabel
+        Me.WavelengthToolStripTextBox = New System.Windows.Forms.ToolStripTextBox
+        Me.WavelengthUnitToolStripLabel = New System.Windows.Forms.ToolStripLabel
         Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripLabel3 = New System.Windows.Forms.ToolStripLabel
-        Me.ToolStripTextBox2 = New System.Windows.Forms.ToolStripTextBox
-        Me.ToolStripLabel4 = New System.Windows.Forms.ToolStripLabel
+        Me.SamplingPeriodToolStripLabel = New System.Windows.Forms.ToolStripLabel
+        Me.SamplingPeriodToolStripTextBox = New System.Windows.Forms.ToolStripTextBox
+        Me.SamplingPeriodUnitToolStripLabel = New System.Windows.Forms.ToolStripLabel
         Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripButton5 = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton6 = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton8 = New System.Windows.Forms.ToolStripButton
+        Me.GraphToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.DisplayToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.AveragingToolStripButton = New System.Windows.Forms.ToolStripButton
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
-        Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel
-        Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.ToolStripStatusLabel
-        Me.ToolStripProgressBar1 = New System.Windows.Forms.ToolStripProgressBar
+        Me.ConnectionToolStripStatusLabel = New System.Windows.Forms.ToolStripStatusLabel
+        Me.FilterToolStripStatusLabel = New System.Windows.Forms.ToolStripStatusLabel
+        Me.GainToolStripStatusLabel = New System.Windows.Forms.ToolStripStatusLabel
+        Me.LevelToolStripProgressBar = New System.Windows.Forms.ToolStripProgressBar
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.DateiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ÖffnenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -118,7 +118,7 @@ Partial Class FRM_Main
         'ToolStrip1
         '
         Me.ToolStrip1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ÖffnenToolStripButton, Me.SpeichernToolStripButton, Me.DruckenToolStripButton, Me.toolStripSeparator, Me.KopierenToolStripButton, Me.toolStripSeparator1, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton7, Me.ToolStripButton4, Me.ToolStripButton3, Me.ToolStripSeparator9, Me.ToolStripLabel1, Me.ToolStripTextBox1, Me.ToolStripLabel2, Me.ToolStripSeparator12, Me.ToolStripLabel3, Me.ToolStripTextBox2, Me.ToolStripLabel4, Me.ToolStripSeparator10, Me.ToolStripButton5, Me.ToolStripButton6, Me.ToolStripButton8})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ÖffnenToolStripButton, Me.SpeichernToolStripButton, Me.DruckenToolStripButton, Me.toolStripSeparator, Me.KopierenToolStripButton, Me.toolStripSeparator1, Me.LoggerModeToolStripButton, Me.RepeatModeToolStripButton, Me.ScrollModeToolStripButton, Me.StopToolStripButton, Me.ClearGraphToolStripButton, Me.ToolStripSeparator9, Me.WavelengthToolStripLabel, Me.WavelengthToolStripTextBox, Me.WavelengthUnitToolStripLabel, Me.ToolStripSeparator12, Me.SamplingPeriodToolStripLabel, Me.SamplingPeriodToolStripTextBox, Me.SamplingPeriodUnitToolStripLabel, Me.ToolStripSeparator10, Me.GraphToolStripButton, Me.DisplayToolStripButton, Me.AveragingToolStripButton})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(655, 25)
@@ -172,181 +172,181 @@ Partial Class FRM_Main
         Me.toolStripSeparator1.Name = "toolStripSeparator1"
         Me.toolStripSeparator1.Size = New System.Drawing.Size(6, 25)
         '
-        'ToolStripButton1
+        'LoggerModeToolStripButton
         '
-        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ToolStripButton1.Image = CType(resources.GetObject("ToolStripButton1.Image"), System.Drawing.Image)
-        Me.ToolStripButton1.ImageTransparentColor = System.Drawing.Color.White
-        Me.ToolStripButton1.Name = "ToolStripButton1"
-        Me.ToolStripButton1.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton1.Text = "Logging Mode"
+        Me.LoggerModeToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.LoggerModeToolStripButton.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LoggerModeToolStripButton.Image = CType(resources.GetObject("LoggerModeToolStripButton.Image"), System.Drawing.Image)
+        Me.LoggerModeToolStripButton.ImageTransparentColor = System.Drawing.Color.White
+        Me.LoggerModeToolStripButton.Name = "LoggerModeToolStripButton"
+        Me.LoggerModeToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.LoggerModeToolStripButton.Text = "Logging Mode"
         '
-        'ToolStripButton2
+        'RepeatModeToolStripButton
         '
-        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton2.Image = CType(resources.GetObject("ToolStripButton2.Image"), System.Drawing.Image)
-        Me.ToolStripButton2.ImageTransparentColor = System.Drawing.Color.White
-        Me.ToolStripButton2.Name = "ToolStripButton2"
-        Me.ToolStripButton2.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton2.Text = "Repeat Mode"
+        Me.RepeatModeToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.RepeatModeToolStripButton.Image = CType(resources.GetObject("RepeatModeToolStripButton.Image"), System.Drawing.Image)
+        Me.RepeatModeToolStripButton.ImageTransparentColor = System.Drawing.Color.White
+        Me.RepeatModeToolStripButton.Name = "RepeatModeToolStripButton"
+        Me.RepeatModeToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.RepeatModeToolStripButton.Text = "Repeat Mode"
         '
-        'ToolStripButton7
+        'ScrollModeToolStripButton
         '
-        Me.ToolStripButton7.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton7.Image = CType(resources.GetObject("ToolStripButton7.Image"), System.Drawing.Image)
-        Me.ToolStripButton7.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolStripButton7.Name = "ToolStripButton7"
-        Me.ToolStripButton7.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton7.Text = "ToolStripButton7"
+        Me.ScrollModeToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ScrollModeToolStripButton.Image = CType(resources.GetObject("ScrollModeToolStripButton.Image"), System.Drawing.Image)
+        Me.ScrollModeToolStripButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.ScrollModeToolStripButton.Name = "ScrollModeToolStripButton"
+        Me.ScrollModeToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.ScrollModeToolStripButton.Text = "ToolStripButton7"
         '
-        'ToolStripButton4
+        'StopToolStripButton
         '
-        Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton4.Image = CType(resources.GetObject("ToolStripButton4.Image"), System.Drawing.Image)
-        Me.ToolStripButton4.ImageTransparentColor = System.Drawing.Color.White
-        Me.ToolStripButton4.Name = "ToolStripButton4"
-        Me.ToolStripButton4.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton4.Text = "Stop"
+        Me.StopToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.StopToolStripButton.Image = CType(resources.GetObject("StopToolStripButton.Image"), System.Drawing.Image)
+        Me.StopToolStripButton.ImageTransparentColor = System.Drawing.Color.White
+        Me.StopToolStripButton.Name = "StopToolStripButton"
+        Me.StopToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.StopToolStripButton.Text = "Stop"
         '
-        'ToolStripButton3
+        'ClearGraphToolStripButton
         '
-        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton3.Image = CType(resources.GetObject("ToolStripButton3.Image"), System.Drawing.Image)
-        Me.ToolStripButton3.ImageTransparentColor = System.Drawing.Color.White
-        Me.ToolStripButton3.Name = "ToolStripButton3"
-        Me.ToolStripButton3.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton3.Text = "Graph löschen"
+        Me.ClearGraphToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ClearGraphToolStripButton.Image = CType(resources.GetObject("ClearGraphToolStripButton.Image"), System.Drawing.Image)
+        Me.ClearGraphToolStripButton.ImageTransparentColor = System.Drawing.Color.White
+        Me.ClearGraphToolStripButton.Name = "ClearGraphToolStripButton"
+        Me.ClearGraphToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.ClearGraphToolStripButton.Text = "Graph löschen"
         '
         'ToolStripSeparator9
         '
         Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
         Me.ToolStripSeparator9.Size = New System.Drawing.Size(6, 25)
         '
-        'ToolStripLabel1
+        'WavelengthToolStripLabel
         '
-        Me.ToolStripLabel1.Name = "ToolStripLabel1"
-        Me.ToolStripLabel1.Size = New System.Drawing.Size(69, 22)
-        Me.ToolStripLabel1.Text = "Wavelength:"
+        Me.WavelengthToolStripLabel.Name = "WavelengthToolStripLabel"
+        Me.WavelengthToolStripLabel.Size = New System.Drawing.Size(69, 22)
+        Me.WavelengthToolStripLabel.Text = "Wavelength:"
         '
-        'ToolStripTextBox1
+        'WavelengthToolStripTextBox
         '
-        Me.ToolStripTextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ToolStripTextBox1.HideSelection = False
-        Me.ToolStripTextBox1.MaxLength = 4
-        Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
-        Me.ToolStripTextBox1.Size = New System.Drawing.Size(30, 25)
-        Me.ToolStripTextBox1.TextBoxTextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.WavelengthToolStripTextBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.WavelengthToolStripTextBox.HideSelection = False
+        Me.WavelengthToolStripTextBox.MaxLength = 4
+        Me.WavelengthToolStripTextBox.Name = "WavelengthToolStripTextBox"
+        Me.WavelengthToolStripTextBox.Size = New System.Drawing.Size(30, 25)
+        Me.WavelengthToolStripTextBox.TextBoxTextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'ToolStripLabel2
+        'WavelengthUnitToolStripLabel
         '
-        Me.ToolStripLabel2.Name = "ToolStripLabel2"
-        Me.ToolStripLabel2.Size = New System.Drawing.Size(21, 22)
-        Me.ToolStripLabel2.Text = "nm"
+        Me.WavelengthUnitToolStripLabel.Name = "WavelengthUnitToolStripLabel"
+        Me.WavelengthUnitToolStripLabel.Size = New System.Drawing.Size(21, 22)
+        Me.WavelengthUnitToolStripLabel.Text = "nm"
         '
         'ToolStripSeparator12
         '
         Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
         Me.ToolStripSeparator12.Size = New System.Drawing.Size(6, 25)
         '
-        'ToolStripLabel3
+        'SamplingPeriodToolStripLabel
         '
-        Me.ToolStripLabel3.Name = "ToolStripLabel3"
-        Me.ToolStripLabel3.Size = New System.Drawing.Size(82, 22)
-        Me.ToolStripLabel3.Text = "Sampling Period"
+        Me.SamplingPeriodToolStripLabel.Name = "SamplingPeriodToolStripLabel"
+        Me.SamplingPeriodToolStripLabel.Size = New System.Drawing.Size(82, 22)
+        Me.SamplingPeriodToolStripLabel.Text = "Sampling Period"
         '
-        'ToolStripTextBox2
+        'SamplingPeriodToolStripTextBox
         '
-        Me.ToolStripTextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.ToolStripTextBox2.HideSelection = False
-        Me.ToolStripTextBox2.MaxLength = 6
-        Me.ToolStripTextBox2.Name = "ToolStripTextBox2"
-        Me.ToolStripTextBox2.Size = New System.Drawing.Size(50, 25)
-        Me.ToolStripTextBox2.TextBoxTextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.SamplingPeriodToolStripTextBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.SamplingPeriodToolStripTextBox.HideSelection = False
+        Me.SamplingPeriodToolStripTextBox.MaxLength = 6
+        Me.SamplingPeriodToolStripTextBox.Name = "SamplingPeriodToolStripTextBox"
+        Me.SamplingPeriodToolStripTextBox.Size = New System.Drawing.Size(50, 25)
+        Me.SamplingPeriodToolStripTextBox.TextBoxTextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'ToolStripLabel4
+        'SamplingPeriodUnitToolStripLabel
         '
-        Me.ToolStripLabel4.Name = "ToolStripLabel4"
-        Me.ToolStripLabel4.Size = New System.Drawing.Size(20, 22)
-        Me.ToolStripLabel4.Text = "ms"
+        Me.SamplingPeriodUnitToolStripLabel.Name = "SamplingPeriodUnitToolStripLabel"
+        Me.SamplingPeriodUnitToolStripLabel.Size = New System.Drawing.Size(20, 22)
+        Me.SamplingPeriodUnitToolStripLabel.Text = "ms"
         '
         'ToolStripSeparator10
         '
         Me.ToolStripSeparator10.Name = "ToolStripSeparator10"
         Me.ToolStripSeparator10.Size = New System.Drawing.Size(6, 25)
         '
-        'ToolStripButton5
+        'GraphToolStripButton
         '
-        Me.ToolStripButton5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton5.Image = CType(resources.GetObject("ToolStripButton5.Image"), System.Drawing.Image)
-        Me.ToolStripButton5.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolStripButton5.Name = "ToolStripButton5"
-        Me.ToolStripButton5.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton5.Text = "Graph"
+        Me.GraphToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.GraphToolStripButton.Image = CType(resources.GetObject("GraphToolStripButton.Image"), System.Drawing.Image)
+        Me.GraphToolStripButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.GraphToolStripButton.Name = "GraphToolStripButton"
+        Me.GraphToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.GraphToolStripButton.Text = "Graph"
         '
-        'ToolStripButton6
+        'DisplayToolStripButton
         '
-        Me.ToolStripButton6.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton6.Image = CType(resources.GetObject("ToolStripButton6.Image"), System.Drawing.Image)
-        Me.ToolStripButton6.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolStripButton6.Name = "ToolStripButton6"
-        Me.ToolStripButton6.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton6.Text = "Display"
+        Me.DisplayToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.DisplayToolStripButton.Image = CType(resources.GetObject("DisplayToolStripButton.Image"), System.Drawing.Image)
+        Me.DisplayToolStripButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.DisplayToolStripButton.Name = "DisplayToolStripButton"
+        Me.DisplayToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.DisplayToolStripButton.Text = "Display"
         '
-        'ToolStripButton8
+        'AveragingToolStripButton
         '
-        Me.ToolStripButton8.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton8.Image = My.Resources.Resources.Average_off
-        Me.ToolStripButton8.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolStripButton8.Name = "ToolStripButton8"
-        Me.ToolStripButton8.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton8.Text = "ToolStripButton8"
+        Me.AveragingToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.AveragingToolStripButton.Image = My.Resources.Resources.Average_off
+        Me.AveragingToolStripButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.AveragingToolStripButton.Name = "AveragingToolStripButton"
+        Me.AveragingToolStripButton.Size = New System.Drawing.Size(23, 22)
+        Me.AveragingToolStripButton.Text = "ToolStripButton8"
         '
         'StatusStrip1
         '
-        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel1, Me.ToolStripStatusLabel3, Me.ToolStripStatusLabel2, Me.ToolStripProgressBar1})
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConnectionToolStripStatusLabel, Me.FilterToolStripStatusLabel, Me.GainToolStripStatusLabel, Me.LevelToolStripProgressBar})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 408)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.Size = New System.Drawing.Size(655, 25)
         Me.StatusStrip1.TabIndex = 2
         Me.StatusStrip1.Text = "StatusStrip1"
         '
-        'ToolStripStatusLabel1
+        'ConnectionToolStripStatusLabel
         '
-        Me.ToolStripStatusLabel1.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
-        Me.ToolStripStatusLabel1.Image = CType(resources.GetObject("ToolStripStatusLabel1.Image"), System.Drawing.Image)
-        Me.ToolStripStatusLabel1.Name = "ToolStripStatusLabel1"
-        Me.ToolStripStatusLabel1.Size = New System.Drawing.Size(179, 20)
-        Me.ToolStripStatusLabel1.Spring = True
-        Me.ToolStripStatusLabel1.Text = "OPM150 not found"
+        Me.ConnectionToolStripStatusLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+        Me.ConnectionToolStripStatusLabel.Image = CType(resources.GetObject("ConnectionToolStripStatusLabel.Image"), System.Drawing.Image)
+        Me.ConnectionToolStripStatusLabel.Name = "ConnectionToolStripStatusLabel"
+        Me.ConnectionToolStripStatusLabel.Size = New System.Drawing.Size(179, 20)
+        Me.ConnectionToolStripStatusLabel.Spring = True
+        Me.ConnectionToolStripStatusLabel.Text = "OPM150 not found"
         '
-        'ToolStripStatusLabel3
+        'FilterToolStripStatusLabel
         '
-        Me.ToolStripStatusLabel3.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
-        Me.ToolStripStatusLabel3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.ToolStripStatusLabel3.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.ToolStripStatusLabel3.Name = "ToolStripStatusLabel3"
-        Me.ToolStripStatusLabel3.Size = New System.Drawing.Size(179, 20)
-        Me.ToolStripStatusLabel3.Spring = True
-        Me.ToolStripStatusLabel3.Text = "Filter:"
-        Me.ToolStripStatusLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.FilterToolStripStatusLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+        Me.FilterToolStripStatusLabel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.FilterToolStripStatusLabel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.FilterToolStripStatusLabel.Name = "FilterToolStripStatusLabel"
+        Me.FilterToolStripStatusLabel.Size = New System.Drawing.Size(179, 20)
+        Me.FilterToolStripStatusLabel.Spring = True
+        Me.FilterToolStripStatusLabel.Text = "Filter:"
+        Me.FilterToolStripStatusLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'ToolStripStatusLabel2
+        'GainToolStripStatusLabel
         '
-        Me.ToolStripStatusLabel2.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
-        Me.ToolStripStatusLabel2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.ToolStripStatusLabel2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(179, 20)
-        Me.ToolStripStatusLabel2.Spring = True
-        Me.ToolStripStatusLabel2.Text = "Gain"
-        Me.ToolStripStatusLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.GainToolStripStatusLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+        Me.GainToolStripStatusLabel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.GainToolStripStatusLabel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.GainToolStripStatusLabel.Name = "GainToolStripStatusLabel"
+        Me.GainToolStripStatusLabel.Size = New System.Drawing.Size(179, 20)
+        Me.GainToolStripStatusLabel.Spring = True
+        Me.GainToolStripStatusLabel.Text = "Gain"
+        Me.GainToolStripStatusLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'ToolStripProgressBar1
+        'LevelToolStripProgressBar
         '
-        Me.ToolStripProgressBar1.Name = "ToolStripProgressBar1"
-        Me.ToolStripProgressBar1.Size = New System.Drawing.Size(100, 19)
-        Me.ToolStripProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+        Me.LevelToolStripProgressBar.Name = "LevelToolStripProgressBar"
+        Me.LevelToolStripProgressBar.Size = New System.Drawing.Size(100, 19)
+        Me.LevelToolStripProgressBar.Style = System.Windows.Forms.ProgressBarStyle.Continuous
         '
         'MenuStrip1
         '

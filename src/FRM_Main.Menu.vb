@@ -33,14 +33,14 @@ Partial Public Class FRM_Main
             ' retranslated. IndexOf is zero-based and Mid is one-based, so +2 starts one
             ' character past the "=". With "Rate = 5" the "=" is at index 5, so Mid starts at
             ' 7 and keeps " 5". With no "=", IndexOf gives -1 and the whole text is kept.
-            vorübergehend = Mid(ToolStripStatusLabel2.Text, ToolStripStatusLabel2.Text.IndexOf("=") + 2)
+            vorübergehend = Mid(GainToolStripStatusLabel.Text, GainToolStripStatusLabel.Text.IndexOf("=") + 2)
             language_change(language, "ALL")
-            ToolStripStatusLabel2.Text = ToolStripStatusLabel2.Text & vorübergehend
+            GainToolStripStatusLabel.Text = GainToolStripStatusLabel.Text & vorübergehend
         End If
 
-        ToolStripStatusLabel1.Text = CON_Status(language, Device_Comm_Status)
+        ConnectionToolStripStatusLabel.Text = CON_Status(language, Device_Comm_Status)
 
-        ToolStripTextBox2.Text = time_delay
+        SamplingPeriodToolStripTextBox.Text = time_delay
 
     End Sub
 
@@ -93,10 +93,10 @@ Partial Public Class FRM_Main
             sw.Write("Detektor: " & detector_name)
             sw.Write(ControlChars.NewLine)
 
-            sw.Write("Wavelength: " & ToolStripTextBox1.Text & "nm")
+            sw.Write("Wavelength: " & WavelengthToolStripTextBox.Text & "nm")
             sw.Write(ControlChars.NewLine)
 
-            sw.Write("Sampling rate: " & ToolStripTextBox2.Text & "ms")
+            sw.Write("Sampling rate: " & SamplingPeriodToolStripTextBox.Text & "ms")
             sw.Write(ControlChars.NewLine)
 
             sw.Write("Filter: ")
@@ -465,11 +465,11 @@ ERROR_TRAP:
         ' InStr is one-based and Remove takes a zero-based start, so Remove(pos) keeps the
         ' text up to and including the ":". If there is no ":", InStr gives 0 and the label is
         ' emptied. An empty label is left as it is.
-        If InStr(ToolStripStatusLabel3.Text, ":") <> Microsoft.VisualBasic.Len(ToolStripStatusLabel3.Text) Then
-            ToolStripStatusLabel3.Text = ToolStripStatusLabel3.Text.Remove(InStr(ToolStripStatusLabel3.Text, ":"))
+        If InStr(FilterToolStripStatusLabel.Text, ":") <> Microsoft.VisualBasic.Len(FilterToolStripStatusLabel.Text) Then
+            FilterToolStripStatusLabel.Text = FilterToolStripStatusLabel.Text.Remove(InStr(FilterToolStripStatusLabel.Text, ":"))
         End If
 
-        ToolStripStatusLabel3.Text = ToolStripStatusLabel3.Text & " " & input_string
+        FilterToolStripStatusLabel.Text = FilterToolStripStatusLabel.Text & " " & input_string
 
     End Sub
 
@@ -522,7 +522,7 @@ ERROR_TRAP:
 
     ''' <summary>
     ''' State 0 is greyed out, 1 is normal and 2 is active. Any other value changes nothing.
-    ''' ToolStripButton5 is enabled only in state 2.
+    ''' GraphToolStripButton is enabled only in state 2.
     ''' </summary>
     Public Sub grey_out(ByVal state As Integer)
 
@@ -570,22 +570,22 @@ ERROR_TRAP:
             DruckenToolStripButton.Enabled = True
             KopierenToolStripButton.Enabled = True
             KopierenToolStripMenuItem.Enabled = True
-            ToolStripButton1.Enabled = False
-            ToolStripButton2.Enabled = False
-            ToolStripButton7.Enabled = False
-            ToolStripButton4.Enabled = False
-            ToolStripButton3.Enabled = False
-            ToolStripTextBox1.Enabled = False
+            LoggerModeToolStripButton.Enabled = False
+            RepeatModeToolStripButton.Enabled = False
+            ScrollModeToolStripButton.Enabled = False
+            StopToolStripButton.Enabled = False
+            ClearGraphToolStripButton.Enabled = False
+            WavelengthToolStripTextBox.Enabled = False
 
-            ToolStripTextBox2.Enabled = False
-            ToolStripButton5.Enabled = False
-            ToolStripButton6.Enabled = False
-            ToolStripButton8.Enabled = False
+            SamplingPeriodToolStripTextBox.Enabled = False
+            GraphToolStripButton.Enabled = False
+            DisplayToolStripButton.Enabled = False
+            AveragingToolStripButton.Enabled = False
 
-            ToolStripLabel1.Enabled = False
-            ToolStripLabel2.Enabled = False
-            ToolStripLabel3.Enabled = False
-            ToolStripLabel4.Enabled = False
+            WavelengthToolStripLabel.Enabled = False
+            WavelengthUnitToolStripLabel.Enabled = False
+            SamplingPeriodToolStripLabel.Enabled = False
+            SamplingPeriodUnitToolStripLabel.Enabled = False
 
         End If
 
@@ -633,22 +633,22 @@ ERROR_TRAP:
             DruckenToolStripButton.Enabled = True
             KopierenToolStripButton.Enabled = True
             KopierenToolStripMenuItem.Enabled = True
-            ToolStripButton1.Enabled = True
-            ToolStripButton2.Enabled = True
-            ToolStripButton7.Enabled = True
-            ToolStripButton4.Enabled = True
-            ToolStripButton3.Enabled = True
-            ToolStripTextBox1.Enabled = True
-            ToolStripTextBox2.Enabled = True
+            LoggerModeToolStripButton.Enabled = True
+            RepeatModeToolStripButton.Enabled = True
+            ScrollModeToolStripButton.Enabled = True
+            StopToolStripButton.Enabled = True
+            ClearGraphToolStripButton.Enabled = True
+            WavelengthToolStripTextBox.Enabled = True
+            SamplingPeriodToolStripTextBox.Enabled = True
             ' Left disabled in the normal state, unlike the other buttons here.
-            ToolStripButton5.Enabled = False
-            ToolStripButton6.Enabled = True
-            ToolStripButton8.Enabled = True
+            GraphToolStripButton.Enabled = False
+            DisplayToolStripButton.Enabled = True
+            AveragingToolStripButton.Enabled = True
 
-            ToolStripLabel1.Enabled = True
-            ToolStripLabel2.Enabled = True
-            ToolStripLabel3.Enabled = True
-            ToolStripLabel4.Enabled = True
+            WavelengthToolStripLabel.Enabled = True
+            WavelengthUnitToolStripLabel.Enabled = True
+            SamplingPeriodToolStripLabel.Enabled = True
+            SamplingPeriodUnitToolStripLabel.Enabled = True
 
         End If
 
@@ -696,21 +696,21 @@ ERROR_TRAP:
             DruckenToolStripButton.Enabled = False
             KopierenToolStripButton.Enabled = False
             KopierenToolStripMenuItem.Enabled = False
-            ToolStripButton1.Enabled = False
-            ToolStripButton2.Enabled = False
-            ToolStripButton7.Enabled = False
-            ToolStripButton4.Enabled = False
-            ToolStripButton3.Enabled = False
-            ToolStripTextBox1.Enabled = True
-            ToolStripTextBox2.Enabled = False
-            ToolStripButton5.Enabled = True
-            ToolStripButton6.Enabled = False
-            ToolStripButton8.Enabled = True
+            LoggerModeToolStripButton.Enabled = False
+            RepeatModeToolStripButton.Enabled = False
+            ScrollModeToolStripButton.Enabled = False
+            StopToolStripButton.Enabled = False
+            ClearGraphToolStripButton.Enabled = False
+            WavelengthToolStripTextBox.Enabled = True
+            SamplingPeriodToolStripTextBox.Enabled = False
+            GraphToolStripButton.Enabled = True
+            DisplayToolStripButton.Enabled = False
+            AveragingToolStripButton.Enabled = True
 
-            ToolStripLabel1.Enabled = True
-            ToolStripLabel2.Enabled = True
-            ToolStripLabel3.Enabled = False
-            ToolStripLabel4.Enabled = False
+            WavelengthToolStripLabel.Enabled = True
+            WavelengthUnitToolStripLabel.Enabled = True
+            SamplingPeriodToolStripLabel.Enabled = False
+            SamplingPeriodUnitToolStripLabel.Enabled = False
 
         End If
 
@@ -739,7 +739,7 @@ ERROR_TRAP:
 
         ' Rechecks the wavelength box against the new limits. The handler is given Nothing as
         ' its EventArgs.
-        Call ToolStripTextBox1_Leave(Me, Nothing)
+        Call WavelengthToolStripTextBox_Leave(Me, Nothing)
 
     End Sub
 

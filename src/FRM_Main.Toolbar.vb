@@ -100,19 +100,19 @@ Partial Public Class FRM_Main
   Me.Enabled = False
  End Sub
 
- Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+ Private Sub LoggerModeToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoggerModeToolStripButton.Click
   EinzelsequenzToolStripMenuItem_Click(Me, Nothing)
  End Sub
 
- Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+ Private Sub RepeatModeToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepeatModeToolStripButton.Click
   WiederholuToolStripMenuItem_Click(Me, Nothing)
  End Sub
 
- Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+ Private Sub StopToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopToolStripButton.Click
   StopToolStripMenuItem_Click(Me, Nothing)
  End Sub
 
- Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+ Private Sub ClearGraphToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearGraphToolStripButton.Click
   LöschenToolStripMenuItem_Click(Me, Nothing)
  End Sub
 
@@ -126,7 +126,7 @@ Partial Public Class FRM_Main
  ''' Graph view: the timer runs at the sampling interval time_delay, and the old curve is discarded
  ''' before resizing.
  ''' </summary>
- Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
+ Private Sub GraphToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GraphToolStripButton.Click
   timer_active = False
   zg1.Visible = True
   lbl_powerdisplay.Visible = False
@@ -141,7 +141,7 @@ Partial Public Class FRM_Main
  ''' Numeric view: the timer switches to delay_display, and the label is emptied and moved to the
  ''' top left corner.
  ''' </summary>
- Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+ Private Sub DisplayToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayToolStripButton.Click
   zg1.Visible = False
   lbl_powerdisplay.Visible = True
   MOD_Timer.Interval = delay_display
@@ -156,12 +156,12 @@ Partial Public Class FRM_Main
   ' Switching autogain on clears the checked state of all six toolbar buttons.
   AutogainToolStripMenuItem.Checked = True
   Autogain = True
-  ToolStripButton1.Checked = False
-  ToolStripButton2.Checked = False
-  ToolStripButton3.Checked = False
-  ToolStripButton4.Checked = False
-  ToolStripButton5.Checked = False
-  ToolStripButton6.Checked = False
+  LoggerModeToolStripButton.Checked = False
+  RepeatModeToolStripButton.Checked = False
+  ClearGraphToolStripButton.Checked = False
+  StopToolStripButton.Checked = False
+  GraphToolStripButton.Checked = False
+  DisplayToolStripButton.Checked = False
  End Sub
 
  ''' <summary>
@@ -179,7 +179,7 @@ Partial Public Class FRM_Main
   Modus_scroll = True
  End Sub
 
- Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+ Private Sub ScrollModeToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScrollModeToolStripButton.Click
   ScrollModeToolStripMenuItem_Click(Me, Nothing)
  End Sub
 
@@ -387,78 +387,78 @@ Partial Public Class FRM_Main
  End Sub
 
 
-Private Sub ToolStripTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress
+Private Sub WavelengthToolStripTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles WavelengthToolStripTextBox.KeyPress
   ' Backspace must pass through before the digit filter, or editing would be impossible.
   If e.KeyChar = Chr(8) Then Exit Sub
   ' Enter commits the value as if focus had left; it is then marked handled like any non-digit, so
   ' it is never inserted.
-  If e.KeyChar = Chr(13) Then ToolStripTextBox1_Leave(Me, Nothing)
+  If e.KeyChar = Chr(13) Then WavelengthToolStripTextBox_Leave(Me, Nothing)
   If Not IsNumeric(e.KeyChar) Then e.Handled = True
 
  End Sub
 
 
-Public  Sub ToolStripTextBox1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.Leave
+Public  Sub WavelengthToolStripTextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles WavelengthToolStripTextBox.Leave
   ' Each assignment to Text raises TextChanged, which may send and store the clamped value. An
   ' empty box counts as below the lower limit, and an upper limit of 0 disables its check.
-  If ToolStripTextBox1.Text = "" OrElse CInt(ToolStripTextBox1.Text) < min_wavelength Then ToolStripTextBox1.Text = min_wavelength : ERROR_Messages(language, 7)
-  If CInt(ToolStripTextBox1.Text) > max_wavelength And max_wavelength > 0 Then ToolStripTextBox1.Text = max_wavelength : ERROR_Messages(language, 8)
+  If WavelengthToolStripTextBox.Text = "" OrElse CInt(WavelengthToolStripTextBox.Text) < min_wavelength Then WavelengthToolStripTextBox.Text = min_wavelength : ERROR_Messages(language, 7)
+  If CInt(WavelengthToolStripTextBox.Text) > max_wavelength And max_wavelength > 0 Then WavelengthToolStripTextBox.Text = max_wavelength : ERROR_Messages(language, 8)
 
   ' Example: 1555 gives 155.5, rounded away from zero to 156, so 1560 is written.
-  If Len(ToolStripTextBox1.Text) >= 3 Then ToolStripTextBox1.Text = Math.Round(CInt(ToolStripTextBox1.Text) / 10, 0, MidpointRounding.AwayFromZero) * 10   ''Round off to nearest 10
+  If Len(WavelengthToolStripTextBox.Text) >= 3 Then WavelengthToolStripTextBox.Text = Math.Round(CInt(WavelengthToolStripTextBox.Text) / 10, 0, MidpointRounding.AwayFromZero) * 10   ''Round off to nearest 10
   ' Three-digit results are padded, e.g. 860 becomes "0860", because TextChanged only acts on
   ' exactly four characters.
-  If Len(ToolStripTextBox1.Text) = 3 Then ToolStripTextBox1.Text = "0" & ToolStripTextBox1.Text
+  If Len(WavelengthToolStripTextBox.Text) = 3 Then WavelengthToolStripTextBox.Text = "0" & WavelengthToolStripTextBox.Text
  End Sub
 
- Private Sub ToolStripTextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.TextChanged
+ Private Sub WavelengthToolStripTextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles WavelengthToolStripTextBox.TextChanged
   ' Acting only at four characters sends a wavelength once the fourth digit is typed, not after
   ' every keystroke.
-  If Len(ToolStripTextBox1.Text) = 4 Then
+  If Len(WavelengthToolStripTextBox.Text) = 4 Then
    ' A limit of 0 disables its check. Assigning Text re-enters this handler, so a clamped
    ' four-digit value is sent and stored by the inner call and again by this one.
-   If CInt(ToolStripTextBox1.Text) < min_wavelength And min_wavelength > 0 Then ToolStripTextBox1.Text = min_wavelength : ERROR_Messages(language, 9)
-   If CInt(ToolStripTextBox1.Text) > max_wavelength And max_wavelength > 0 Then ToolStripTextBox1.Text = max_wavelength : ERROR_Messages(language, 10)
-   Send_Wavelength(ToolStripTextBox1.Text)
+   If CInt(WavelengthToolStripTextBox.Text) < min_wavelength And min_wavelength > 0 Then WavelengthToolStripTextBox.Text = min_wavelength : ERROR_Messages(language, 9)
+   If CInt(WavelengthToolStripTextBox.Text) > max_wavelength And max_wavelength > 0 Then WavelengthToolStripTextBox.Text = max_wavelength : ERROR_Messages(language, 10)
+   Send_Wavelength(WavelengthToolStripTextBox.Text)
    ' The last sent wavelength is kept under "Lambda" in the user registry.
-   My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "Lambda", ToolStripTextBox1.Text)
+   My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "Lambda", WavelengthToolStripTextBox.Text)
   End If
  End Sub
 
- Private Sub ToolStripTextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox2.KeyPress
+ Private Sub SamplingPeriodToolStripTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles SamplingPeriodToolStripTextBox.KeyPress
   If e.KeyChar = Chr(8) Then Exit Sub
   ' Same digit-only filter as the wavelength box, without the Enter shortcut.
   If Not IsNumeric(e.KeyChar) Then e.Handled = True
  End Sub
 
- Private Sub ToolStripTextBox2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox2.Leave
+ Private Sub SamplingPeriodToolStripTextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles SamplingPeriodToolStripTextBox.Leave
   ' On leaving, an empty value or one below min_sampling_rate is replaced by the minimum and
   ' stored again, since TextChanged stores the raw text.
-  If ToolStripTextBox2.Text = "" OrElse CInt(ToolStripTextBox2.Text) < min_sampling_rate Then
-   ToolStripTextBox2.Text = min_sampling_rate
-   My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "time_delay", ToolStripTextBox2.Text)
+  If SamplingPeriodToolStripTextBox.Text = "" OrElse CInt(SamplingPeriodToolStripTextBox.Text) < min_sampling_rate Then
+   SamplingPeriodToolStripTextBox.Text = min_sampling_rate
+   My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "time_delay", SamplingPeriodToolStripTextBox.Text)
   End If
  End Sub
 
- Private Sub ToolStripTextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox2.TextChanged
+ Private Sub SamplingPeriodToolStripTextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SamplingPeriodToolStripTextBox.TextChanged
   ' Empty or non-positive input falls back to min_sampling_rate, so the timer never receives an
   ' interval of 0.
-  If ToolStripTextBox2.Text = "" Then
+  If SamplingPeriodToolStripTextBox.Text = "" Then
    time_delay = min_sampling_rate
   Else
-   If CInt(ToolStripTextBox2.Text) <= 0 Then time_delay = min_sampling_rate Else time_delay = CInt(ToolStripTextBox2.Text)
+   If CInt(SamplingPeriodToolStripTextBox.Text) <= 0 Then time_delay = min_sampling_rate Else time_delay = CInt(SamplingPeriodToolStripTextBox.Text)
   End If
 
   ' The new interval reaches the timer only in graph view; the numeric view keeps delay_display.
   If zg1.Visible = True Then MOD_Timer.Interval = time_delay : set_redraw_interval()
   ' The raw text is stored, which can be empty or below the minimum until Leave corrects it.
-  My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "time_delay", ToolStripTextBox2.Text)
+  My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\OPM150", "time_delay", SamplingPeriodToolStripTextBox.Text)
  End Sub
 
- Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+ Private Sub AveragingToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AveragingToolStripButton.Click
   ' Turning averaging on also sets acquisition_init to 1; the icon always reflects the current
   ' mode.
-  If averaging_mode = True Then averaging_mode = False : ToolStripButton8.Image = My.Resources.Average_off Else averaging_mode = True : acquisition_init = 1 : ToolStripButton8.Image = My.Resources.Average_on
+  If averaging_mode = True Then averaging_mode = False : AveragingToolStripButton.Image = My.Resources.Average_off Else averaging_mode = True : acquisition_init = 1 : AveragingToolStripButton.Image = My.Resources.Average_on
  End Sub
 
 End Class

@@ -35,9 +35,9 @@ Partial Public Class FRM_Main
   Friend WithEvents SuchenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents toolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
   Friend WithEvents InfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents ConnectionToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
   Friend WithEvents VerstärkungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents GainToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
   Friend WithEvents Stufe1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents Stufe2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents Stufe3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -57,8 +57,8 @@ Partial Public Class FRM_Main
   Friend WithEvents DruckvorschauToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ExportierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
-  Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
-  Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+  Friend WithEvents LevelToolStripProgressBar As System.Windows.Forms.ToolStripProgressBar
+  Friend WithEvents LoggerModeToolStripButton As System.Windows.Forms.ToolStripButton
 
 #Region "Deklarationen"
   ''' <summary>

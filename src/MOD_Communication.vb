@@ -327,7 +327,7 @@ Module MOD_Communication
                 FRM_Main.Stufe3ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe4ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe5ToolStripMenuItem.Checked = False
-                FRM_Main.ToolStripStatusLabel2.Text = Left(FRM_Main.ToolStripStatusLabel2.Text, FRM_Main.ToolStripStatusLabel2.Text.IndexOf("=") + 1) & " x 1"
+                FRM_Main.GainToolStripStatusLabel.Text = Left(FRM_Main.GainToolStripStatusLabel.Text, FRM_Main.GainToolStripStatusLabel.Text.IndexOf("=") + 1) & " x 1"
                 FRM_Main.gain = 1
             Case "V2" & vbLf & vbCr, "V2" & "OK" & vbLf & vbCr
 
@@ -336,7 +336,7 @@ Module MOD_Communication
                 FRM_Main.Stufe3ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe4ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe5ToolStripMenuItem.Checked = False
-                FRM_Main.ToolStripStatusLabel2.Text = Left(FRM_Main.ToolStripStatusLabel2.Text, FRM_Main.ToolStripStatusLabel2.Text.IndexOf("=") + 1) & " x 10"
+                FRM_Main.GainToolStripStatusLabel.Text = Left(FRM_Main.GainToolStripStatusLabel.Text, FRM_Main.GainToolStripStatusLabel.Text.IndexOf("=") + 1) & " x 10"
                 FRM_Main.gain = 2
             Case "V3" & vbLf & vbCr, "V3" & "OK" & vbLf & vbCr
 
@@ -345,7 +345,7 @@ Module MOD_Communication
                 FRM_Main.Stufe3ToolStripMenuItem.Checked = True
                 FRM_Main.Stufe4ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe5ToolStripMenuItem.Checked = False
-                FRM_Main.ToolStripStatusLabel2.Text = Left(FRM_Main.ToolStripStatusLabel2.Text, FRM_Main.ToolStripStatusLabel2.Text.IndexOf("=") + 1) & " x 100"
+                FRM_Main.GainToolStripStatusLabel.Text = Left(FRM_Main.GainToolStripStatusLabel.Text, FRM_Main.GainToolStripStatusLabel.Text.IndexOf("=") + 1) & " x 100"
                 FRM_Main.gain = 3
             Case "V4" & vbLf & vbCr, "V4" & "OK" & vbLf & vbCr
 
@@ -354,7 +354,7 @@ Module MOD_Communication
                 FRM_Main.Stufe3ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe4ToolStripMenuItem.Checked = True
                 FRM_Main.Stufe5ToolStripMenuItem.Checked = False
-                FRM_Main.ToolStripStatusLabel2.Text = Left(FRM_Main.ToolStripStatusLabel2.Text, FRM_Main.ToolStripStatusLabel2.Text.IndexOf("=") + 1) & " x 1000"
+                FRM_Main.GainToolStripStatusLabel.Text = Left(FRM_Main.GainToolStripStatusLabel.Text, FRM_Main.GainToolStripStatusLabel.Text.IndexOf("=") + 1) & " x 1000"
                 FRM_Main.gain = 4
             Case "V5" & vbLf & vbCr, "V5" & "OK" & vbLf & vbCr
 
@@ -363,7 +363,7 @@ Module MOD_Communication
                 FRM_Main.Stufe3ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe4ToolStripMenuItem.Checked = False
                 FRM_Main.Stufe5ToolStripMenuItem.Checked = True
-                FRM_Main.ToolStripStatusLabel2.Text = Left(FRM_Main.ToolStripStatusLabel2.Text, FRM_Main.ToolStripStatusLabel2.Text.IndexOf("=") + 1) & " x 10.000"
+                FRM_Main.GainToolStripStatusLabel.Text = Left(FRM_Main.GainToolStripStatusLabel.Text, FRM_Main.GainToolStripStatusLabel.Text.IndexOf("=") + 1) & " x 10.000"
                 FRM_Main.gain = 5
         End Select
 
@@ -390,16 +390,16 @@ Module MOD_Communication
 
         'Progress Bar set value
 
-        If FRM_Main.Stufe1ToolStripMenuItem.Checked = True Then FRM_Main.ToolStripProgressBar1.Value = device_power / 122.85
-        If FRM_Main.Stufe2ToolStripMenuItem.Checked = True Then FRM_Main.ToolStripProgressBar1.Value = device_power / 12.285
-        If FRM_Main.Stufe3ToolStripMenuItem.Checked = True Then FRM_Main.ToolStripProgressBar1.Value = device_power / 1.2285
-        If FRM_Main.Stufe4ToolStripMenuItem.Checked = True Then FRM_Main.ToolStripProgressBar1.Value = device_power / 122.85
-        If FRM_Main.Stufe5ToolStripMenuItem.Checked = True Then FRM_Main.ToolStripProgressBar1.Value = device_power / 12.285
+        If FRM_Main.Stufe1ToolStripMenuItem.Checked = True Then FRM_Main.LevelToolStripProgressBar.Value = device_power / 122.85
+        If FRM_Main.Stufe2ToolStripMenuItem.Checked = True Then FRM_Main.LevelToolStripProgressBar.Value = device_power / 12.285
+        If FRM_Main.Stufe3ToolStripMenuItem.Checked = True Then FRM_Main.LevelToolStripProgressBar.Value = device_power / 1.2285
+        If FRM_Main.Stufe4ToolStripMenuItem.Checked = True Then FRM_Main.LevelToolStripProgressBar.Value = device_power / 122.85
+        If FRM_Main.Stufe5ToolStripMenuItem.Checked = True Then FRM_Main.LevelToolStripProgressBar.Value = device_power / 12.285
 
         'Autogain when is left (autogain active)
-        If FRM_Main.ToolStripProgressBar1.Value > FRM_Main.Autogain_up_threshold Then FRM_Main.ToolStripProgressBar1.ForeColor = Color.Red
+        If FRM_Main.LevelToolStripProgressBar.Value > FRM_Main.Autogain_up_threshold Then FRM_Main.LevelToolStripProgressBar.ForeColor = Color.Red
         ' Near full scale the gain steps down by one level, never below 1.
-        If FRM_Main.ToolStripProgressBar1.Value > FRM_Main.Autogain_up_threshold Then
+        If FRM_Main.LevelToolStripProgressBar.Value > FRM_Main.Autogain_up_threshold Then
             If FRM_Main.Autogain = True Then
                 If FRM_Main.gain > 1 Then
                     Send_Device("V" & CStr(FRM_Main.gain - 1))
@@ -408,9 +408,9 @@ Module MOD_Communication
         End If
 
         'Autogain when is right (autogain active)
-        If FRM_Main.ToolStripProgressBar1.Value < FRM_Main.Autogain_down_threshold Then FRM_Main.ToolStripProgressBar1.ForeColor = Color.Red
+        If FRM_Main.LevelToolStripProgressBar.Value < FRM_Main.Autogain_down_threshold Then FRM_Main.LevelToolStripProgressBar.ForeColor = Color.Red
         ' Near the bottom of the range the gain steps up by one level, never above 5.
-        If FRM_Main.ToolStripProgressBar1.Value < FRM_Main.Autogain_down_threshold Then
+        If FRM_Main.LevelToolStripProgressBar.Value < FRM_Main.Autogain_down_threshold Then
             If FRM_Main.Autogain = True Then
                 If FRM_Main.gain < 5 Then
                     Send_Device("V" & CStr(FRM_Main.gain + 1))
@@ -419,12 +419,12 @@ Module MOD_Communication
         End If
 
         'Autogain when is in between (autogain active)
-        If FRM_Main.ToolStripProgressBar1.Value < FRM_Main.Autogain_up_threshold And FRM_Main.ToolStripProgressBar1.Value > FRM_Main.Autogain_down_threshold Then FRM_Main.ToolStripProgressBar1.ForeColor = Color.DarkBlue
+        If FRM_Main.LevelToolStripProgressBar.Value < FRM_Main.Autogain_up_threshold And FRM_Main.LevelToolStripProgressBar.Value > FRM_Main.Autogain_down_threshold Then FRM_Main.LevelToolStripProgressBar.ForeColor = Color.DarkBlue
 
         'Filter calc
-        If FRM_Main.ToolStripTextBox1.Text <> "" Then
+        If FRM_Main.WavelengthToolStripTextBox.Text <> "" Then
             ' Outside the min/max wavelength no filter correction is applied.
-            If CInt(FRM_Main.ToolStripTextBox1.Text) < FRM_Main.min_wavelength Or CInt(FRM_Main.ToolStripTextBox1.Text) > FRM_Main.max_wavelength Then
+            If CInt(FRM_Main.WavelengthToolStripTextBox.Text) < FRM_Main.min_wavelength Or CInt(FRM_Main.WavelengthToolStripTextBox.Text) > FRM_Main.max_wavelength Then
                 filter_value_sum = 1
             Else
                 filter_value_sum = 1
@@ -434,7 +434,7 @@ Module MOD_Communication
                     ' column 1, and transmission values from column 3 onward in 10 nm steps. With
                     ' a start of 400 and a wavelength of 455 the column is CInt(5.5 + 3) = 8,
                     ' because CInt rounds 8.5 to the even value. Enabled rows multiply together.
-                    If (FRM_Main.Filter_array(i, 0) = 1) Then filter_value_sum = filter_value_sum * FRM_Main.Filter_array(i, CInt((CInt(FRM_Main.ToolStripTextBox1.Text) - FRM_Main.Filter_array(i, 1)) / 10 + 3))
+                    If (FRM_Main.Filter_array(i, 0) = 1) Then filter_value_sum = filter_value_sum * FRM_Main.Filter_array(i, CInt((CInt(FRM_Main.WavelengthToolStripTextBox.Text) - FRM_Main.Filter_array(i, 1)) / 10 + 3))
                 Next
                 Math.Round(filter_value_sum, 6)
             End If

@@ -65,7 +65,7 @@ Module MOD_Glob_language
 
                 ' Setting the item's own Font stops it from inheriting the strip font. From then
                 ' on, this button follows only assignments made to it directly.
-                FRM_Main.ToolStripButton1.Font = EU_Font_grp
+                FRM_Main.LoggerModeToolStripButton.Font = EU_Font_grp
 
                 ' "&" marks the following letter as the Alt access key. Keep the letters distinct
                 ' within one menu level so each key reaches one item.
@@ -104,32 +104,32 @@ Module MOD_Glob_language
                 FRM_Main.SuchenToolStripMenuItem.Text = "&Suchen"
                 FRM_Main.InfoToolStripMenuItem.Text = "Inf&o..."
                 FRM_Main.TZAInfoToolStripMenuItem1.Text = "OPM Info"
-                FRM_Main.ToolStripLabel1.Text = "Wellenlänge:"
+                FRM_Main.WavelengthToolStripLabel.Text = "Wellenlänge:"
                 'FRM_main buttons:
                 FRM_Main.ÖffnenToolStripButton.Text = "Ö&ffnen"
                 FRM_Main.SpeichernToolStripButton.Text = "&Speichern"
                 FRM_Main.DruckenToolStripButton.Text = "&Drucken"
                 FRM_Main.KopierenToolStripButton.Text = "&Kopieren"
-                FRM_Main.ToolStripButton1.Text = "Logger Modus"
-                FRM_Main.ToolStripButton7.Text = "Scroll Modus"
-                FRM_Main.ToolStripButton2.Text = "Repeat Modus"
-                FRM_Main.ToolStripButton4.Text = "Stop"
-                FRM_Main.ToolStripButton3.Text = "Graph löschen"
-                FRM_Main.ToolStripButton5.Text = "Graph"
-                FRM_Main.ToolStripButton6.Text = "LCD Anzeige"
-                FRM_Main.ToolStripButton8.Text = "Mittelwertbildung"
+                FRM_Main.LoggerModeToolStripButton.Text = "Logger Modus"
+                FRM_Main.ScrollModeToolStripButton.Text = "Scroll Modus"
+                FRM_Main.RepeatModeToolStripButton.Text = "Repeat Modus"
+                FRM_Main.StopToolStripButton.Text = "Stop"
+                FRM_Main.ClearGraphToolStripButton.Text = "Graph löschen"
+                FRM_Main.GraphToolStripButton.Text = "Graph"
+                FRM_Main.DisplayToolStripButton.Text = "LCD Anzeige"
+                FRM_Main.AveragingToolStripButton.Text = "Mittelwertbildung"
                 ' Applying the language resets the filter and gain status texts to their bare
                 ' form. Any filter name or gain value shown before is gone until the code that
                 ' writes them runs again.
-                FRM_Main.ToolStripStatusLabel3.Text = "Filter: -"
-                FRM_Main.ToolStripStatusLabel2.Text = "Verstärkung ="
-                FRM_Main.ToolStripLabel4.Text = "ms"
-                FRM_Main.ToolStripLabel2.Text = "nm"
+                FRM_Main.FilterToolStripStatusLabel.Text = "Filter: -"
+                FRM_Main.GainToolStripStatusLabel.Text = "Verstärkung ="
+                FRM_Main.SamplingPeriodUnitToolStripLabel.Text = "ms"
+                FRM_Main.WavelengthUnitToolStripLabel.Text = "nm"
 
                 FRM_Main.zg1.GraphPane.Title.Text = "OPM150"
                 FRM_Main.zg1.GraphPane.XAxis.Title.Text = "Punkte"
                 FRM_Main.zg1.GraphPane.YAxis.Title.Text = "Leistung /   "
-                FRM_Main.ToolStripLabel3.Text = "Wiederholrate:"
+                FRM_Main.SamplingPeriodToolStripLabel.Text = "Wiederholrate:"
 
             End If
             '*******************************************************************************************************************************
@@ -238,7 +238,7 @@ Module MOD_Glob_language
                 FRM_Main.zg1.GraphPane.XAxis.Title.FontSpec.Family = EU_Font
                 FRM_Main.zg1.GraphPane.YAxis.Title.FontSpec.Family = EU_Font
 
-                FRM_Main.ToolStripButton1.Font = EU_Font_grp
+                FRM_Main.LoggerModeToolStripButton.Font = EU_Font_grp
 
                 FRM_Main.DateiToolStripMenuItem.Text = "&File"
                 FRM_Main.ÖffnenToolStripMenuItem.Text = "&Open"
@@ -275,30 +275,30 @@ Module MOD_Glob_language
                 FRM_Main.SuchenToolStripMenuItem.Text = "&Search"
                 FRM_Main.InfoToolStripMenuItem.Text = "Inf&o..."
                 FRM_Main.TZAInfoToolStripMenuItem1.Text = "OPM Info"
-                FRM_Main.ToolStripLabel1.Text = "Wavelength:"
+                FRM_Main.WavelengthToolStripLabel.Text = "Wavelength:"
 
                 'FRM_main buttons:
                 FRM_Main.ÖffnenToolStripButton.Text = "O&pen"
                 FRM_Main.SpeichernToolStripButton.Text = "&Save"
                 FRM_Main.DruckenToolStripButton.Text = "&Print"
                 FRM_Main.KopierenToolStripButton.Text = "&Copy"
-                FRM_Main.ToolStripButton1.Text = "Logger Mode"
-                FRM_Main.ToolStripButton7.Text = "Scroll Mode"
-                FRM_Main.ToolStripButton2.Text = "Repeat Mode"
-                FRM_Main.ToolStripButton4.Text = "Stop"
-                FRM_Main.ToolStripButton3.Text = "Clear graph"
-                FRM_Main.ToolStripButton5.Text = "Graph"
-                FRM_Main.ToolStripButton6.Text = "LCD Display"
-                FRM_Main.ToolStripButton8.Text = "Averaging"
-                FRM_Main.ToolStripStatusLabel3.Text = "Filter: -"
-                FRM_Main.ToolStripStatusLabel2.Text = "Gain ="
-                FRM_Main.ToolStripLabel4.Text = "ms"
-                FRM_Main.ToolStripLabel2.Text = "nm"
+                FRM_Main.LoggerModeToolStripButton.Text = "Logger Mode"
+                FRM_Main.ScrollModeToolStripButton.Text = "Scroll Mode"
+                FRM_Main.RepeatModeToolStripButton.Text = "Repeat Mode"
+                FRM_Main.StopToolStripButton.Text = "Stop"
+                FRM_Main.ClearGraphToolStripButton.Text = "Clear graph"
+                FRM_Main.GraphToolStripButton.Text = "Graph"
+                FRM_Main.DisplayToolStripButton.Text = "LCD Display"
+                FRM_Main.AveragingToolStripButton.Text = "Averaging"
+                FRM_Main.FilterToolStripStatusLabel.Text = "Filter: -"
+                FRM_Main.GainToolStripStatusLabel.Text = "Gain ="
+                FRM_Main.SamplingPeriodUnitToolStripLabel.Text = "ms"
+                FRM_Main.WavelengthUnitToolStripLabel.Text = "nm"
 
                 FRM_Main.zg1.GraphPane.Title.Text = "OPM150"
                 FRM_Main.zg1.GraphPane.XAxis.Title.Text = "Points"
                 FRM_Main.zg1.GraphPane.YAxis.Title.Text = "Power /   "
-                FRM_Main.ToolStripLabel3.Text = "Sampling period:"
+                FRM_Main.SamplingPeriodToolStripLabel.Text = "Sampling period:"
 
 
             End If
@@ -407,7 +407,7 @@ Module MOD_Glob_language
                 FRM_Main.zg1.GraphPane.XAxis.Title.FontSpec.Family = CN_Font
                 FRM_Main.zg1.GraphPane.YAxis.Title.FontSpec.Family = CN_Font
 
-                FRM_Main.ToolStripButton1.Font = CN_Font_grp
+                FRM_Main.LoggerModeToolStripButton.Font = CN_Font_grp
 
                 ' The Chinese menu texts carry no "&", so the menus have no Alt access keys in
                 ' this language.
@@ -446,30 +446,30 @@ Module MOD_Glob_language
                 FRM_Main.SuchenToolStripMenuItem.Text = "搜索"
                 FRM_Main.InfoToolStripMenuItem.Text = "信息"
                 FRM_Main.TZAInfoToolStripMenuItem1.Text = "OPM信息"
-                FRM_Main.ToolStripLabel1.Text = "波长"
+                FRM_Main.WavelengthToolStripLabel.Text = "波长"
 
                 'FRM_main buttons:
                 FRM_Main.ÖffnenToolStripButton.Text = "O&pen"
                 FRM_Main.SpeichernToolStripButton.Text = "&Save"
                 FRM_Main.DruckenToolStripButton.Text = "&Print"
                 FRM_Main.KopierenToolStripButton.Text = "&Copy"
-                FRM_Main.ToolStripButton1.Text = "Logger Mode"
-                FRM_Main.ToolStripButton7.Text = "Scroll Mode"
-                FRM_Main.ToolStripButton2.Text = "Repeat Mode"
-                FRM_Main.ToolStripButton4.Text = "Stop"
-                FRM_Main.ToolStripButton3.Text = "Clear graph"
-                FRM_Main.ToolStripButton5.Text = "Graph"
-                FRM_Main.ToolStripButton6.Text = "LCD Display"
-                FRM_Main.ToolStripButton8.Text = "Averaging"
-                FRM_Main.ToolStripStatusLabel3.Text = "滤光片: -"
-                FRM_Main.ToolStripStatusLabel2.Text = "增益="
-                FRM_Main.ToolStripLabel4.Text = "毫秒"
-                FRM_Main.ToolStripLabel2.Text = "纳米"
+                FRM_Main.LoggerModeToolStripButton.Text = "Logger Mode"
+                FRM_Main.ScrollModeToolStripButton.Text = "Scroll Mode"
+                FRM_Main.RepeatModeToolStripButton.Text = "Repeat Mode"
+                FRM_Main.StopToolStripButton.Text = "Stop"
+                FRM_Main.ClearGraphToolStripButton.Text = "Clear graph"
+                FRM_Main.GraphToolStripButton.Text = "Graph"
+                FRM_Main.DisplayToolStripButton.Text = "LCD Display"
+                FRM_Main.AveragingToolStripButton.Text = "Averaging"
+                FRM_Main.FilterToolStripStatusLabel.Text = "滤光片: -"
+                FRM_Main.GainToolStripStatusLabel.Text = "增益="
+                FRM_Main.SamplingPeriodUnitToolStripLabel.Text = "毫秒"
+                FRM_Main.WavelengthUnitToolStripLabel.Text = "纳米"
 
                 FRM_Main.zg1.GraphPane.Title.Text = "OPM150"
                 FRM_Main.zg1.GraphPane.XAxis.Title.Text = "点"
                 FRM_Main.zg1.GraphPane.YAxis.Title.Text = "功率 /   "
-                FRM_Main.ToolStripLabel3.Text = "采样周期:"
+                FRM_Main.SamplingPeriodToolStripLabel.Text = "采样周期:"
             End If
             '*******************************************************************************************************************************
             'It is IMPORTANT that here the change for a single Form can affect only with the Forms name the global menu point that holds the ALL variation.

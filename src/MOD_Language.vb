@@ -65,7 +65,7 @@ Module MOD_Language
                 FRM_Main.zg1.GraphPane.YAxis.Title.FontSpec.Family = EU_Font
 
                 'toolstrip
-                FRM_Main.ToolStripButton1.Font = EU_Font_grp
+                FRM_Main.LoggerModeToolStripButton.Font = EU_Font_grp
 
                 'main menue
                 FRM_Main.DateiToolStripMenuItem.Text = "&Datei"
@@ -105,27 +105,27 @@ Module MOD_Language
                 FRM_Main.TZAInfoToolStripMenuItem1.Text = "OPM Info"
 
                 'toolstrip
-                FRM_Main.ToolStripLabel1.Text = "Wellenlänge:"
+                FRM_Main.WavelengthToolStripLabel.Text = "Wellenlänge:"
                 ' Ampersands mark the Alt mnemonic letter. The menu item and the toolbar button
                 ' for the same command use the same letter.
                 FRM_Main.ÖffnenToolStripButton.Text = "Ö&ffnen"
                 FRM_Main.SpeichernToolStripButton.Text = "&Speichern"
                 FRM_Main.DruckenToolStripButton.Text = "&Drucken"
                 FRM_Main.KopierenToolStripButton.Text = "&Kopieren"
-                FRM_Main.ToolStripButton1.Text = "Logger Modus"
-                FRM_Main.ToolStripButton7.Text = "Scroll Modus"
-                FRM_Main.ToolStripButton2.Text = "Repeat Modus"
-                FRM_Main.ToolStripButton4.Text = "Stop"
-                FRM_Main.ToolStripButton3.Text = "Graph löschen"
-                FRM_Main.ToolStripButton5.Text = "Graph"
-                FRM_Main.ToolStripButton6.Text = "LCD Anzeige"
-                FRM_Main.ToolStripButton8.Text = "Mittelwertbildung"
+                FRM_Main.LoggerModeToolStripButton.Text = "Logger Modus"
+                FRM_Main.ScrollModeToolStripButton.Text = "Scroll Modus"
+                FRM_Main.RepeatModeToolStripButton.Text = "Repeat Modus"
+                FRM_Main.StopToolStripButton.Text = "Stop"
+                FRM_Main.ClearGraphToolStripButton.Text = "Graph löschen"
+                FRM_Main.GraphToolStripButton.Text = "Graph"
+                FRM_Main.DisplayToolStripButton.Text = "LCD Anzeige"
+                FRM_Main.AveragingToolStripButton.Text = "Mittelwertbildung"
 
                 'statusstrip
-                FRM_Main.ToolStripStatusLabel3.Text = "Filter: -"
-                FRM_Main.ToolStripStatusLabel2.Text = "Verstärkung ="
-                FRM_Main.ToolStripLabel4.Text = "ms"
-                FRM_Main.ToolStripLabel2.Text = "nm"
+                FRM_Main.FilterToolStripStatusLabel.Text = "Filter: -"
+                FRM_Main.GainToolStripStatusLabel.Text = "Verstärkung ="
+                FRM_Main.SamplingPeriodUnitToolStripLabel.Text = "ms"
+                FRM_Main.WavelengthUnitToolStripLabel.Text = "nm"
 
                 'graph
                 FRM_Main.zg1.GraphPane.Title.Text = "OPM150"
@@ -133,7 +133,7 @@ Module MOD_Language
                 ' The Y title ends with a slash and spaces in all three languages, and no unit is
                 ' set here.
                 FRM_Main.zg1.GraphPane.YAxis.Title.Text = "Leistung /   "
-                FRM_Main.ToolStripLabel3.Text = "Wiederholrate:"
+                FRM_Main.SamplingPeriodToolStripLabel.Text = "Wiederholrate:"
 
             End If
 
@@ -238,7 +238,7 @@ Module MOD_Language
                 FRM_Main.zg1.GraphPane.YAxis.Title.FontSpec.Family = EU_Font
 
                 'toolstrip
-                FRM_Main.ToolStripButton1.Font = EU_Font_grp
+                FRM_Main.LoggerModeToolStripButton.Font = EU_Font_grp
 
                 'main menue
                 FRM_Main.DateiToolStripMenuItem.Text = "&File"
@@ -278,31 +278,31 @@ Module MOD_Language
                 FRM_Main.TZAInfoToolStripMenuItem1.Text = "OPM Info"
 
                 'toolstrip
-                FRM_Main.ToolStripLabel1.Text = "Wavelength:"
+                FRM_Main.WavelengthToolStripLabel.Text = "Wavelength:"
                 FRM_Main.ÖffnenToolStripButton.Text = "O&pen"
                 FRM_Main.SpeichernToolStripButton.Text = "&Save"
                 FRM_Main.DruckenToolStripButton.Text = "&Print"
                 FRM_Main.KopierenToolStripButton.Text = "&Copy"
-                FRM_Main.ToolStripButton1.Text = "Logger Mode"
-                FRM_Main.ToolStripButton7.Text = "Scroll Mode"
-                FRM_Main.ToolStripButton2.Text = "Repeat Mode"
-                FRM_Main.ToolStripButton4.Text = "Stop"
-                FRM_Main.ToolStripButton3.Text = "Clear graph"
-                FRM_Main.ToolStripButton5.Text = "Graph"
-                FRM_Main.ToolStripButton6.Text = "LCD Display"
-                FRM_Main.ToolStripButton8.Text = "Averaging"
+                FRM_Main.LoggerModeToolStripButton.Text = "Logger Mode"
+                FRM_Main.ScrollModeToolStripButton.Text = "Scroll Mode"
+                FRM_Main.RepeatModeToolStripButton.Text = "Repeat Mode"
+                FRM_Main.StopToolStripButton.Text = "Stop"
+                FRM_Main.ClearGraphToolStripButton.Text = "Clear graph"
+                FRM_Main.GraphToolStripButton.Text = "Graph"
+                FRM_Main.DisplayToolStripButton.Text = "LCD Display"
+                FRM_Main.AveragingToolStripButton.Text = "Averaging"
 
                 'statusstrip
-                FRM_Main.ToolStripStatusLabel3.Text = "Filter: -"
-                FRM_Main.ToolStripStatusLabel2.Text = "Gain ="
-                FRM_Main.ToolStripLabel4.Text = "ms"
-                FRM_Main.ToolStripLabel2.Text = "nm"
+                FRM_Main.FilterToolStripStatusLabel.Text = "Filter: -"
+                FRM_Main.GainToolStripStatusLabel.Text = "Gain ="
+                FRM_Main.SamplingPeriodUnitToolStripLabel.Text = "ms"
+                FRM_Main.WavelengthUnitToolStripLabel.Text = "nm"
 
                 'graph
                 FRM_Main.zg1.GraphPane.Title.Text = "OPM150"
                 FRM_Main.zg1.GraphPane.XAxis.Title.Text = "Points"
                 FRM_Main.zg1.GraphPane.YAxis.Title.Text = "Power /   "
-                FRM_Main.ToolStripLabel3.Text = "Sampling period:"
+                FRM_Main.SamplingPeriodToolStripLabel.Text = "Sampling period:"
 
             End If
 
@@ -397,7 +397,7 @@ Module MOD_Language
                 FRM_Main.zg1.GraphPane.YAxis.Title.FontSpec.Family = CN_Font
 
                 'toolstrip
-                FRM_Main.ToolStripButton1.Font = CN_Font_grp
+                FRM_Main.LoggerModeToolStripButton.Font = CN_Font_grp
 
                 'main menue
                 FRM_Main.DateiToolStripMenuItem.Text = "文件"
@@ -438,31 +438,31 @@ Module MOD_Language
                 FRM_Main.TZAInfoToolStripMenuItem1.Text = "OPM信息"
 
                 'toolstrip
-                FRM_Main.ToolStripLabel1.Text = "波长"
+                FRM_Main.WavelengthToolStripLabel.Text = "波长"
                 FRM_Main.ÖffnenToolStripButton.Text = "O&pen"
                 FRM_Main.SpeichernToolStripButton.Text = "&Save"
                 FRM_Main.DruckenToolStripButton.Text = "&Print"
                 FRM_Main.KopierenToolStripButton.Text = "&Copy"
-                FRM_Main.ToolStripButton1.Text = "Logger Mode"
-                FRM_Main.ToolStripButton7.Text = "Scroll Mode"
-                FRM_Main.ToolStripButton2.Text = "Repeat Mode"
-                FRM_Main.ToolStripButton4.Text = "Stop"
-                FRM_Main.ToolStripButton3.Text = "Clear graph"
-                FRM_Main.ToolStripButton5.Text = "Graph"
-                FRM_Main.ToolStripButton6.Text = "LCD Display"
-                FRM_Main.ToolStripButton8.Text = "Averaging"
+                FRM_Main.LoggerModeToolStripButton.Text = "Logger Mode"
+                FRM_Main.ScrollModeToolStripButton.Text = "Scroll Mode"
+                FRM_Main.RepeatModeToolStripButton.Text = "Repeat Mode"
+                FRM_Main.StopToolStripButton.Text = "Stop"
+                FRM_Main.ClearGraphToolStripButton.Text = "Clear graph"
+                FRM_Main.GraphToolStripButton.Text = "Graph"
+                FRM_Main.DisplayToolStripButton.Text = "LCD Display"
+                FRM_Main.AveragingToolStripButton.Text = "Averaging"
 
                 'statusstrip
-                FRM_Main.ToolStripStatusLabel3.Text = "滤光片: -"
-                FRM_Main.ToolStripStatusLabel2.Text = "增益="
-                FRM_Main.ToolStripLabel4.Text = "毫秒"
-                FRM_Main.ToolStripLabel2.Text = "纳米"
+                FRM_Main.FilterToolStripStatusLabel.Text = "滤光片: -"
+                FRM_Main.GainToolStripStatusLabel.Text = "增益="
+                FRM_Main.SamplingPeriodUnitToolStripLabel.Text = "毫秒"
+                FRM_Main.WavelengthUnitToolStripLabel.Text = "纳米"
 
                 'graph
                 FRM_Main.zg1.GraphPane.Title.Text = "OPM150"
                 FRM_Main.zg1.GraphPane.XAxis.Title.Text = "点"
                 FRM_Main.zg1.GraphPane.YAxis.Title.Text = "功率 /   "
-                FRM_Main.ToolStripLabel3.Text = "采样周期:"
+                FRM_Main.SamplingPeriodToolStripLabel.Text = "采样周期:"
 
             End If
 

@@ -31,7 +31,7 @@ Public Class FileTests
     <Test>
     Public Sub FiltersDivideTheReadingAndNarrowTheRange()
         LoadFilter(FilterFile("Grey50", 600, 700, "0,5"))
-        Assert.AreEqual({"Grey50", "Filter: Grey50 "}, Program.Ui(Function() {Program.Main.Filter1ToolStripMenuItem.Text, Program.Main.ToolStripStatusLabel3.Text}))
+        Assert.AreEqual({"Grey50", "Filter: Grey50 "}, Program.Ui(Function() {Program.Main.Filter1ToolStripMenuItem.Text, Program.Main.FilterToolStripStatusLabel.Text}))
         Assert.IsTrue(Program.Ui(Function() Program.Main.Filter1ToolStripMenuItem.Checked And Not Program.Main.NoFilterToolStripMenuItem.Checked))
         Assert.AreEqual({600, 700}, {Program.Main.min_wavelength, Program.Main.max_wavelength})
         Program.WaitForPower(2000)
@@ -46,7 +46,7 @@ Public Class FileTests
         Program.WaitForPower(2000)
         LoadFilter(FilterFile("Grey25", 500, 680, "0.25"))
         Assert.AreEqual({600, 680}, {Program.Main.min_wavelength, Program.Main.max_wavelength})
-        StringAssert.EndsWith("Grey50 + Grey25 ", Program.Ui(Function() Program.Main.ToolStripStatusLabel3.Text))
+        StringAssert.EndsWith("Grey50 + Grey25 ", Program.Ui(Function() Program.Main.FilterToolStripStatusLabel.Text))
         Program.WaitForPower(8000)
 
         Program.Ui(Sub() Program.Main.Filter1ToolStripMenuItem.PerformClick())

@@ -12,16 +12,16 @@ Public Class MeterTests
     End Sub
 
     Private Shared Function Enabled() As Boolean
-        Return Program.Ui(Function() Program.Main.EinzelsequenzToolStripMenuItem.Enabled AndAlso Program.Main.ToolStripTextBox1.Enabled)
+        Return Program.Ui(Function() Program.Main.EinzelsequenzToolStripMenuItem.Enabled AndAlso Program.Main.WavelengthToolStripTextBox.Enabled)
     End Function
 
     Private Shared Sub Press(ByVal key As Char)
-        Program.Ui(Sub() GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Program.Main.ToolStripTextBox1.TextBox, {New KeyPressEventArgs(key)}))
+        Program.Ui(Sub() GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Program.Main.WavelengthToolStripTextBox.TextBox, {New KeyPressEventArgs(key)}))
     End Sub
 
     <Test>
     Public Sub ConnectsAndAsksForTheGain()
-        Program.WaitFor(Function() Program.Main.ToolStripStatusLabel2.Text.StartsWith("Gain = x "), "the gain reply")
+        Program.WaitFor(Function() Program.Main.GainToolStripStatusLabel.Text.StartsWith("Gain = x "), "the gain reply")
         Assert.IsTrue(Enabled())
     End Sub
 
@@ -29,10 +29,10 @@ Public Class MeterTests
     Public Sub UnpluggedMeterIsReportedAndFoundAgain()
         Program.Meter("unplugged")
         Program.Ui(Sub() Program.Main.Stufe3ToolStripMenuItem.PerformClick())
-        Program.WaitFor(Function() Program.Main.ToolStripStatusLabel1.Text = "OPM 150 not Connected", "not connected")
+        Program.WaitFor(Function() Program.Main.ConnectionToolStripStatusLabel.Text = "OPM 150 not Connected", "not connected")
         Assert.IsFalse(Enabled())
         Program.Meter("1000")
-        Program.WaitFor(Function() Program.Main.ToolStripStatusLabel1.Text = "OPM150 connected", "connected again")
+        Program.WaitFor(Function() Program.Main.ConnectionToolStripStatusLabel.Text = "OPM150 connected", "connected again")
         Assert.IsTrue(Enabled())
     End Sub
 
@@ -53,34 +53,34 @@ Public Class MeterTests
     <Test>
     Public Sub WavelengthIsRoundedSentAndStoredAndThePowerStays()
         Press("x"c)
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "0455")
+        Program.Ui(Sub() Program.Main.WavelengthToolStripTextBox.Text = "0455")
         Press(ChrW(13))
-        Assert.AreEqual("0460", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
+        Assert.AreEqual("0460", Program.Ui(Function() Program.Main.WavelengthToolStripTextBox.Text))
         Assert.AreEqual("0460", Registry.GetValue(Program.Key, "Lambda", ""))
         Program.WaitFor(Function() Math.Abs(OPM150.MOD_Communication.Correction_factor - 0.143) < 0.0001, "the K reply for 460 nm")
         Program.WaitForPower(1000)
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "1500")
+        Program.Ui(Sub() Program.Main.WavelengthToolStripTextBox.Text = "1500")
         Assert.IsFalse(Program.Ui(Function() Program.Main.Enabled), "a message holds the window disabled")
         Assert.AreEqual(Program.Messages(10), Program.CloseMessage())
         Assert.IsTrue(Program.Ui(Function() Program.Main.Enabled))
-        Assert.AreEqual("1100", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "300")
+        Assert.AreEqual("1100", Program.Ui(Function() Program.Main.WavelengthToolStripTextBox.Text))
+        Program.Ui(Sub() Program.Main.WavelengthToolStripTextBox.Text = "300")
         Press(ChrW(13))
         Assert.AreEqual(Program.Messages(7), Program.CloseMessage())
         Assert.AreEqual("0400", Registry.GetValue(Program.Key, "Lambda", ""))
         Program.WaitForPower(1000)
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "")
+        Program.Ui(Sub() Program.Main.WavelengthToolStripTextBox.Text = "")
         Press(ChrW(13))
         Assert.AreEqual(Program.Messages(7), Program.CloseMessage(), "an empty box is raised to the lower limit")
-        Assert.AreEqual("0400", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
+        Assert.AreEqual("0400", Program.Ui(Function() Program.Main.WavelengthToolStripTextBox.Text))
         Dim detector As Integer = Program.Main.max_wavelength_Detector
         Program.Ui(Sub()
-                       Program.Main.ToolStripTextBox1.Text = "0650"
+                       Program.Main.WavelengthToolStripTextBox.Text = "0650"
                        Program.Main.max_wavelength_Detector = 0
                        Program.Main.check_minmax_wavelenth()
                    End Sub)
         Assert.IsNull(Program.CloseMessage(), "an upper limit of 0 is no limit")
-        Assert.AreEqual("0650", Program.Ui(Function() Program.Main.ToolStripTextBox1.Text))
+        Assert.AreEqual("0650", Program.Ui(Function() Program.Main.WavelengthToolStripTextBox.Text))
         Program.Ui(Sub()
                        Program.Main.max_wavelength_Detector = detector
                        Program.Main.check_minmax_wavelenth()
@@ -90,11 +90,11 @@ Public Class MeterTests
     <Test>
     Public Sub GainLevelTurnsAutogainOffAndAutogainStepsTheGain()
         Program.Ui(Sub() Program.Main.Stufe1ToolStripMenuItem.PerformClick())
-        Program.WaitFor(Function() Program.Main.ToolStripStatusLabel2.Text = "Gain = x 1" AndAlso Program.Main.Stufe1ToolStripMenuItem.Checked, "gain 1")
+        Program.WaitFor(Function() Program.Main.GainToolStripStatusLabel.Text = "Gain = x 1" AndAlso Program.Main.Stufe1ToolStripMenuItem.Checked, "gain 1")
         Assert.IsFalse(Program.Main.Autogain Or Program.Ui(Function() Program.Main.AutogainToolStripMenuItem.Checked))
         Program.Ui(Sub() Program.Main.AutogainToolStripMenuItem.PerformClick())
         Program.Ui(Sub() Program.Main.EinzelsequenzToolStripMenuItem.PerformClick())
-        Program.WaitFor(Function() Program.Main.ToolStripStatusLabel2.Text = "Gain = x 10.000", "autogain up to gain 5")
+        Program.WaitFor(Function() Program.Main.GainToolStripStatusLabel.Text = "Gain = x 10.000", "autogain up to gain 5")
         Program.Meter("30000")
         Program.WaitFor(Function() Program.Main.gain = 4, "autogain down to gain 4")
     End Sub

@@ -50,11 +50,11 @@ Public Class Program
     Public Shared Sub Reset()
         Meter("1000")
         OPM150.MOD_Timer.timer_active = False
-        If Main.lbl_powerdisplay.Visible Then Ui(Sub() Main.ToolStripButton5.PerformClick())
-        If Main.averaging_mode Then Ui(Sub() Main.ToolStripButton8.PerformClick())
+        If Main.lbl_powerdisplay.Visible Then Ui(Sub() Main.GraphToolStripButton.PerformClick())
+        If Main.averaging_mode Then Ui(Sub() Main.AveragingToolStripButton.PerformClick())
         Thread.Sleep(300)
         CloseMessage()
-        WaitFor(Function() Main.ToolStripStatusLabel1.Text = CON_Status(Main.language, 6) AndAlso Main.Enabled AndAlso Main.EinzelsequenzToolStripMenuItem.Enabled, "the meter")
+        WaitFor(Function() Main.ConnectionToolStripStatusLabel.Text = CON_Status(Main.language, 6) AndAlso Main.Enabled AndAlso Main.EinzelsequenzToolStripMenuItem.Enabled, "the meter")
         Ui(Sub() Main.AutogainToolStripMenuItem.PerformClick())
         Ui(Sub() Main.NoFilterToolStripMenuItem.PerformClick())
     End Sub
@@ -114,8 +114,8 @@ Public Class Program
             Thread.Sleep(50)
         Loop
         Main = CType(Application.OpenForms("FRM_Main"), FRM_Main)
-        WaitFor(Function() Main.ToolStripStatusLabel1.Text = CON_Status("EN", 6), "the meter")
-        Shown = Ui(Function() {Main.ToolStripTextBox1.Text, Main.ToolStripTextBox2.Text, Main.DateiToolStripMenuItem.Text})
+        WaitFor(Function() Main.ConnectionToolStripStatusLabel.Text = CON_Status("EN", 6), "the meter")
+        Shown = Ui(Function() {Main.WavelengthToolStripTextBox.Text, Main.SamplingPeriodToolStripTextBox.Text, Main.DateiToolStripMenuItem.Text})
         For code As Integer = 1 To 12
             Messages(code) = Ui(Function()
                                     ERROR_Messages("EN", code)

@@ -54,7 +54,7 @@ Public Class ViewTests
         Dim stopped As Integer = Program.Ui(Function() Program.Points().Count)
         Thread.Sleep(300)
         Assert.AreEqual(stopped, Program.Ui(Function() Program.Points().Count), "Stop halts")
-        Program.Ui(Sub() Program.Main.ToolStripButton3.PerformClick())
+        Program.Ui(Sub() Program.Main.ClearGraphToolStripButton.PerformClick())
         Assert.AreEqual(0, Program.Ui(Function() Program.Points().Count), "Clear empties")
         Program.Ui(Sub() Program.Main.WiederholuToolStripMenuItem.PerformClick())
         Program.WaitFor(Function() Program.Points().Count >= 45, "a full repeat width")
@@ -64,14 +64,14 @@ Public Class ViewTests
 
     <Test>
     Public Sub SamplingPeriodIsStoredAndAtLeast30ms()
-        Program.Ui(Sub() Program.Main.ToolStripTextBox2.Text = "70")
+        Program.Ui(Sub() Program.Main.SamplingPeriodToolStripTextBox.Text = "70")
         Assert.AreEqual(70, OPM150.MOD_Timer.Interval)
         Assert.AreEqual("70", Registry.GetValue(Program.Key, "time_delay", ""))
-        Program.Ui(Sub() Program.Main.ToolStripTextBox2.Text = "20")
-        Raise(Program.Main.ToolStripTextBox2, "OnLeave", EventArgs.Empty)
-        Assert.AreEqual({"30", "30"}, {Program.Ui(Function() Program.Main.ToolStripTextBox2.Text), Registry.GetValue(Program.Key, "time_delay", "")})
+        Program.Ui(Sub() Program.Main.SamplingPeriodToolStripTextBox.Text = "20")
+        Raise(Program.Main.SamplingPeriodToolStripTextBox, "OnLeave", EventArgs.Empty)
+        Assert.AreEqual({"30", "30"}, {Program.Ui(Function() Program.Main.SamplingPeriodToolStripTextBox.Text), Registry.GetValue(Program.Key, "time_delay", "")})
         Assert.AreEqual(30, OPM150.MOD_Timer.Interval)
-        Program.Ui(Sub() Program.Main.ToolStripTextBox2.Text = "40")
+        Program.Ui(Sub() Program.Main.SamplingPeriodToolStripTextBox.Text = "40")
     End Sub
 
     <Test>
@@ -88,11 +88,11 @@ Public Class ViewTests
     <Test>
     Public Sub DigitalReadoutShowsThePowerWithItsUnit()
         Program.Meter("2500")
-        Program.Ui(Sub() Program.Main.ToolStripButton6.PerformClick())
+        Program.Ui(Sub() Program.Main.DisplayToolStripButton.PerformClick())
         Assert.AreEqual(200, OPM150.MOD_Timer.Interval)
         Program.WaitFor(Function() Program.Main.lbl_powerdisplay.Text = CStr(2.5) & "µW", "2.5µW in the readout")
         Assert.IsFalse(Program.Ui(Function() Program.Main.zg1.Visible))
-        Program.Ui(Sub() Program.Main.ToolStripButton5.PerformClick())
+        Program.Ui(Sub() Program.Main.GraphToolStripButton.PerformClick())
         Assert.IsTrue(Program.Ui(Function() Program.Main.zg1.Visible And Not Program.Main.lbl_powerdisplay.Visible))
         Assert.AreEqual(40, OPM150.MOD_Timer.Interval)
     End Sub
@@ -100,13 +100,13 @@ Public Class ViewTests
     <Test>
     Public Sub AveragingSmoothsAStep()
         Program.WaitForPower(1000)
-        Program.Ui(Sub() Program.Main.ToolStripButton8.PerformClick())
+        Program.Ui(Sub() Program.Main.AveragingToolStripButton.PerformClick())
         Assert.IsTrue(Program.Main.averaging_mode)
         Program.WaitFor(Function() OPM150.MOD_Communication.acquisition_init = Program.Main.average_samples, "averaging over the stored samples")
         Program.Meter("2000")
         Program.WaitFor(Function() Program.Points()(Program.Points().Count - 1).Y > 1100 And Program.Points()(Program.Points().Count - 1).Y < 1900, "an averaged step")
         Program.WaitFor(Function() Math.Abs(Program.Points()(Program.Points().Count - 1).Y - 2000) < 20, "the new power")
-        Program.Ui(Sub() Program.Main.ToolStripButton8.PerformClick())
+        Program.Ui(Sub() Program.Main.AveragingToolStripButton.PerformClick())
         Assert.IsFalse(Program.Main.averaging_mode)
     End Sub
 
@@ -137,11 +137,11 @@ Public Class ViewTests
         Assert.AreEqual({60, 6, 1}, {Program.Main.repeat_xwidth, Program.Main.average_samples, Program.Main.Units})
         Assert.AreEqual({"60", "6", "1"}, {Registry.GetValue(Program.Key, "X_repeat_width", ""), Registry.GetValue(Program.Key, "averaging_samples", ""), Registry.GetValue(Program.Key, "Units", "").ToString})
         Program.Meter("0")
-        Program.Ui(Sub() Program.Main.ToolStripButton6.PerformClick())
+        Program.Ui(Sub() Program.Main.DisplayToolStripButton.PerformClick())
         Program.WaitFor(Function() Program.Main.lbl_powerdisplay.Text = "- " & ChrW(&H221E) & " dBm", "minus infinity dBm")
         Program.Meter("1000")
         Program.WaitFor(Function() Program.Main.lbl_powerdisplay.Text = "-30dBm", "-30dBm")
-        Program.Ui(Sub() Program.Main.ToolStripButton5.PerformClick())
+        Program.Ui(Sub() Program.Main.GraphToolStripButton.PerformClick())
 
         form = Preferences()
         Program.Ui(Sub()
@@ -162,14 +162,14 @@ Public Class ViewTests
                            form.BTN_set_OK.PerformClick()
                        End Sub)
             Assert.AreEqual(choice(1), Registry.GetValue(Program.Key, "language", ""))
-            Assert.AreEqual(choice.Skip(2).ToArray(), Program.Ui(Function() New Object() {Program.Main.DateiToolStripMenuItem.Text, Program.Main.ToolStripStatusLabel1.Text, OPM150.My.MyProject.Forms.FRM_Info.Lbl_Device.Text}))
-            StringAssert.Contains("= x ", Program.Ui(Function() Program.Main.ToolStripStatusLabel2.Text), "the gain is kept")
+            Assert.AreEqual(choice.Skip(2).ToArray(), Program.Ui(Function() New Object() {Program.Main.DateiToolStripMenuItem.Text, Program.Main.ConnectionToolStripStatusLabel.Text, OPM150.My.MyProject.Forms.FRM_Info.Lbl_Device.Text}))
+            StringAssert.Contains("= x ", Program.Ui(Function() Program.Main.GainToolStripStatusLabel.Text), "the gain is kept")
         Next
         Program.Ui(Sub() Program.Main.language = "DE")
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "1500")
+        Program.Ui(Sub() Program.Main.WavelengthToolStripTextBox.Text = "1500")
         StringAssert.StartsWith("Der zulässige Wellenlängenbereich", Program.CloseMessage())
         Program.Ui(Sub() Program.Main.language = "EN")
-        Program.Ui(Sub() Program.Main.ToolStripTextBox1.Text = "0650")
+        Program.Ui(Sub() Program.Main.WavelengthToolStripTextBox.Text = "0650")
     End Sub
 
     <Test>
