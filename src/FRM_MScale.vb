@@ -1,6 +1,6 @@
 Imports ZedGraph
 Public Class FRM_MScale
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
+    Private Sub Btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
         ' Text that is no number, such as "." or "1..2", leaves the axis unchanged, as empty
         ' fields do, but the form still closes.
         On Error GoTo CLOSE_FORM
@@ -56,7 +56,7 @@ CLOSE_FORM:
     Private Sub Txt_MScale_Max_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_MScale_Max.KeyPress
         If AscW(e.KeyChar) = 13 Then
             ' Enter in the Max field applies the limits and closes the form.
-            Call Button1_Click(Me, Nothing)
+            Call Btn_OK_Click(Me, Nothing)
         End If
         If AscW(e.KeyChar) = 8 Or AscW(e.KeyChar) = AscW(".") Or (IsNumeric(e.KeyChar)) = True And Len(Txt_MScale_Max.Text) <= 5 Then
         Else

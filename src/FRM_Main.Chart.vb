@@ -104,12 +104,12 @@ Partial Public Class FRM_Main
         NoFilterToolStripMenuItem.Checked = True
 
         ' Starte Thread um mit Device zu reden
-        Dim Read_Device_thread As New System.Threading.Thread(AddressOf OpenDevice)
-        Read_Device_thread.Start()
+        Dim Open_Device_thread As New System.Threading.Thread(AddressOf OpenDevice)
+        Open_Device_thread.Start()
 
         ' Starte Thread um vom Device zu lesen
-        Dim Activate_Fahrbefecht As New System.Threading.Thread(AddressOf Read_Device)
-        Activate_Fahrbefecht.Start()
+        Dim Read_Device_thread As New System.Threading.Thread(AddressOf Read_Device)
+        Read_Device_thread.Start()
 
         ' Starte Thread um Timer zu erstellen
         Dim Timer_execute_thread As New System.Threading.Thread(AddressOf acquisition_timer)
@@ -144,10 +144,10 @@ Partial Public Class FRM_Main
     Private Sub CreateGraph(ByVal zgc As ZedGraph.ZedGraphControl)
         Dim myPane As ZedGraph.GraphPane = zg1.GraphPane
         ' erzeugt eine neue leere Liste für den Kanal 1
-        Dim PointPair_OMP150_Ch1 As New ZedGraph.PointPairList()
+        Dim PointPair_OPM150_Ch1 As New ZedGraph.PointPairList()
         ' baut den Linie für den Kanal 1 auf und befüllt sie mit der Liste
         Dim myCurve_ch1 As ZedGraph.LineItem = _
-        myPane.AddCurve("Channel 1", PointPair_OMP150_Ch1, Color.Red, ZedGraph.SymbolType.None)
+        myPane.AddCurve("Channel 1", PointPair_OPM150_Ch1, Color.Red, ZedGraph.SymbolType.None)
         ' Titel ist nicht verfügbar da die Legende ausgeschalten ist
         myPane.legend.IsVisible = False
         ' die Punkte innerhalb der Linie sind weiss aufgefüllt

@@ -47,7 +47,7 @@ Partial Class FRM_Main
         Me.ExportierenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.toolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator
         Me.DruckenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.DruckvorschauToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SeiteEinrichtenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.SeitenansichtToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.toolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
         Me.BeendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -59,7 +59,7 @@ Partial Class FRM_Main
         Me.ErfassungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.EinzelsequenzToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ScrollModeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.WiederholuToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.WiederholungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator
         Me.StopToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.LöschenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -359,7 +359,7 @@ Partial Class FRM_Main
         '
         'DateiToolStripMenuItem
         '
-        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ÖffnenToolStripMenuItem, Me.toolStripSeparator2, Me.SpeichernToolStripMenuItem, Me.SpeichernunterToolStripMenuItem, Me.ExportierenToolStripMenuItem, Me.toolStripSeparator3, Me.DruckenToolStripMenuItem, Me.DruckvorschauToolStripMenuItem, Me.SeitenansichtToolStripMenuItem, Me.toolStripSeparator4, Me.BeendenToolStripMenuItem})
+        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ÖffnenToolStripMenuItem, Me.toolStripSeparator2, Me.SpeichernToolStripMenuItem, Me.SpeichernunterToolStripMenuItem, Me.ExportierenToolStripMenuItem, Me.toolStripSeparator3, Me.DruckenToolStripMenuItem, Me.SeiteEinrichtenToolStripMenuItem, Me.SeitenansichtToolStripMenuItem, Me.toolStripSeparator4, Me.BeendenToolStripMenuItem})
         Me.DateiToolStripMenuItem.Name = "DateiToolStripMenuItem"
         Me.DateiToolStripMenuItem.Size = New System.Drawing.Size(35, 20)
         Me.DateiToolStripMenuItem.Text = "&File"
@@ -413,11 +413,11 @@ Partial Class FRM_Main
         Me.DruckenToolStripMenuItem.Size = New System.Drawing.Size(154, 22)
         Me.DruckenToolStripMenuItem.Text = "&Print"
         '
-        'DruckvorschauToolStripMenuItem
+        'SeiteEinrichtenToolStripMenuItem
         '
-        Me.DruckvorschauToolStripMenuItem.Name = "DruckvorschauToolStripMenuItem"
-        Me.DruckvorschauToolStripMenuItem.Size = New System.Drawing.Size(154, 22)
-        Me.DruckvorschauToolStripMenuItem.Text = "Page setup"
+        Me.SeiteEinrichtenToolStripMenuItem.Name = "SeiteEinrichtenToolStripMenuItem"
+        Me.SeiteEinrichtenToolStripMenuItem.Size = New System.Drawing.Size(154, 22)
+        Me.SeiteEinrichtenToolStripMenuItem.Text = "Page setup"
         '
         'SeitenansichtToolStripMenuItem
         '
@@ -472,7 +472,7 @@ Partial Class FRM_Main
         '
         'ErfassungToolStripMenuItem
         '
-        Me.ErfassungToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EinzelsequenzToolStripMenuItem, Me.ScrollModeToolStripMenuItem, Me.WiederholuToolStripMenuItem, Me.ToolStripSeparator8, Me.StopToolStripMenuItem, Me.LöschenToolStripMenuItem})
+        Me.ErfassungToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EinzelsequenzToolStripMenuItem, Me.ScrollModeToolStripMenuItem, Me.WiederholungToolStripMenuItem, Me.ToolStripSeparator8, Me.StopToolStripMenuItem, Me.LöschenToolStripMenuItem})
         Me.ErfassungToolStripMenuItem.Name = "ErfassungToolStripMenuItem"
         Me.ErfassungToolStripMenuItem.Size = New System.Drawing.Size(70, 20)
         Me.ErfassungToolStripMenuItem.Text = "Acquisition"
@@ -489,11 +489,11 @@ Partial Class FRM_Main
         Me.ScrollModeToolStripMenuItem.Size = New System.Drawing.Size(149, 22)
         Me.ScrollModeToolStripMenuItem.Text = "Scroll Mode"
         '
-        'WiederholuToolStripMenuItem
+        'WiederholungToolStripMenuItem
         '
-        Me.WiederholuToolStripMenuItem.Name = "WiederholuToolStripMenuItem"
-        Me.WiederholuToolStripMenuItem.Size = New System.Drawing.Size(149, 22)
-        Me.WiederholuToolStripMenuItem.Text = "Repeat Mode"
+        Me.WiederholungToolStripMenuItem.Name = "WiederholungToolStripMenuItem"
+        Me.WiederholungToolStripMenuItem.Size = New System.Drawing.Size(149, 22)
+        Me.WiederholungToolStripMenuItem.Text = "Repeat Mode"
         '
         'ToolStripSeparator8
         '

@@ -407,7 +407,7 @@ ERROR_TRAP:
         ' These run even when the dialog was cancelled, so the status bar and wavelength
         ' limits are always refreshed.
         Call filtername_to_statusbar()
-        Call check_minmax_wavelenth()
+        Call check_minmax_wavelength()
 
         Exit Sub
 
@@ -533,12 +533,12 @@ ERROR_TRAP:
             SpeichernToolStripMenuItem.Enabled = False
             SpeichernunterToolStripMenuItem.Enabled = False
             DruckenToolStripMenuItem.Enabled = True
-            DruckvorschauToolStripMenuItem.Enabled = True
+            SeiteEinrichtenToolStripMenuItem.Enabled = True
             SeitenansichtToolStripMenuItem.Enabled = True
             ExportierenToolStripMenuItem.Enabled = False
             EinzelsequenzToolStripMenuItem.Enabled = False
             ScrollModeToolStripMenuItem.Enabled = False
-            WiederholuToolStripMenuItem.Enabled = False
+            WiederholungToolStripMenuItem.Enabled = False
             StopToolStripMenuItem.Enabled = False
             LöschenToolStripMenuItem.Enabled = False
             Stufe1ToolStripMenuItem.Enabled = False
@@ -596,12 +596,12 @@ ERROR_TRAP:
             SpeichernToolStripMenuItem.Enabled = True
             SpeichernunterToolStripMenuItem.Enabled = True
             DruckenToolStripMenuItem.Enabled = True
-            DruckvorschauToolStripMenuItem.Enabled = True
+            SeiteEinrichtenToolStripMenuItem.Enabled = True
             SeitenansichtToolStripMenuItem.Enabled = True
             ExportierenToolStripMenuItem.Enabled = True
             EinzelsequenzToolStripMenuItem.Enabled = True
             ScrollModeToolStripMenuItem.Enabled = True
-            WiederholuToolStripMenuItem.Enabled = True
+            WiederholungToolStripMenuItem.Enabled = True
             StopToolStripMenuItem.Enabled = True
             LöschenToolStripMenuItem.Enabled = True
             Stufe1ToolStripMenuItem.Enabled = True
@@ -659,12 +659,12 @@ ERROR_TRAP:
             SpeichernToolStripMenuItem.Enabled = False
             SpeichernunterToolStripMenuItem.Enabled = False
             DruckenToolStripMenuItem.Enabled = False
-            DruckvorschauToolStripMenuItem.Enabled = False
+            SeiteEinrichtenToolStripMenuItem.Enabled = False
             SeitenansichtToolStripMenuItem.Enabled = False
             ExportierenToolStripMenuItem.Enabled = False
             EinzelsequenzToolStripMenuItem.Enabled = False
             ScrollModeToolStripMenuItem.Enabled = False
-            WiederholuToolStripMenuItem.Enabled = False
+            WiederholungToolStripMenuItem.Enabled = False
             StopToolStripMenuItem.Enabled = False
             LöschenToolStripMenuItem.Enabled = False
             Stufe1ToolStripMenuItem.Enabled = True
@@ -716,7 +716,7 @@ ERROR_TRAP:
 
     End Sub
 
-    Public Sub check_minmax_wavelenth()
+    Public Sub check_minmax_wavelength()
 
         Dim wave_count As Integer
 
@@ -860,7 +860,7 @@ ERROR_TRAP:
 
     End Sub
 
-    Private Sub WiederholuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WiederholuToolStripMenuItem.Click
+    Private Sub WiederholungToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WiederholungToolStripMenuItem.Click
 
 
         Call set_redraw_interval()

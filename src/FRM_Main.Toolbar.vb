@@ -59,7 +59,7 @@ Partial Public Class FRM_Main
   zg1.DoPrintPreview()
  End Sub
 
- Private Sub DruckvorschauToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DruckvorschauToolStripMenuItem.Click
+ Private Sub SeiteEinrichtenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SeiteEinrichtenToolStripMenuItem.Click
   zg1.DoPageSetup()
  End Sub
 
@@ -105,7 +105,7 @@ Partial Public Class FRM_Main
  End Sub
 
  Private Sub RepeatModeToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepeatModeToolStripButton.Click
-  WiederholuToolStripMenuItem_Click(Me, Nothing)
+  WiederholungToolStripMenuItem_Click(Me, Nothing)
  End Sub
 
  Private Sub StopToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopToolStripButton.Click
@@ -188,7 +188,7 @@ Partial Public Class FRM_Main
  ''' NoFilterToolStripMenuItem_Click, so the wavelength limits follow every filter change.
  ''' </summary>
  Private Sub Filter1ToolStripMenuItem_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Filter1ToolStripMenuItem.CheckStateChanged
-  check_minmax_wavelenth()
+  check_minmax_wavelength()
  End Sub
  ''' <summary>
  ''' Toggles filter 1. Turning the last active filter off falls back to "no filter"; turning any
@@ -231,7 +231,7 @@ Partial Public Class FRM_Main
  End Sub
 
  Private Sub Filter2ToolStripMenuItem_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Filter2ToolStripMenuItem.CheckStateChanged
-  check_minmax_wavelenth()
+  check_minmax_wavelength()
  End Sub
  Private Sub Filter2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Filter2ToolStripMenuItem.Click
   If Filter_array(2, 0) = 1 Then
@@ -251,7 +251,7 @@ Partial Public Class FRM_Main
  End Sub
 
  Private Sub Filter3ToolStripMenuItem_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Filter3ToolStripMenuItem.CheckStateChanged
-  check_minmax_wavelenth()
+  check_minmax_wavelength()
  End Sub
  Private Sub Filter3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Filter3ToolStripMenuItem.Click
   If Filter_array(3, 0) = 1 Then
@@ -271,7 +271,7 @@ Partial Public Class FRM_Main
  End Sub
 
  Private Sub Filter4ToolStripMenuItem_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Filter4ToolStripMenuItem.CheckStateChanged
-  check_minmax_wavelenth()
+  check_minmax_wavelength()
  End Sub
  Private Sub Filter4ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Filter4ToolStripMenuItem.Click
   If Filter_array(4, 0) = 1 Then
@@ -292,7 +292,7 @@ Partial Public Class FRM_Main
 
 
  Private Sub Filter5ToolStripMenuItem_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Filter5ToolStripMenuItem.CheckStateChanged
-  check_minmax_wavelenth()
+  check_minmax_wavelength()
  End Sub
  Private Sub Filter5ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Filter5ToolStripMenuItem.Click
   If Filter_array(5, 0) = 1 Then

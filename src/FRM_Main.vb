@@ -45,7 +45,7 @@ Partial Public Class FRM_Main
   Friend WithEvents Stufe5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ErfassungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents EinzelsequenzToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents WiederholuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents WiederholungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents StopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents LöschenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
@@ -54,7 +54,7 @@ Partial Public Class FRM_Main
   Friend WithEvents KopierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents toolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
   Friend WithEvents EinstellungenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents DruckvorschauToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents SeiteEinrichtenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ExportierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
   Friend WithEvents LevelToolStripProgressBar As System.Windows.Forms.ToolStripProgressBar
@@ -93,7 +93,7 @@ Partial Public Class FRM_Main
   ''' </summary>
   Public min_wavelength_Detector As Integer = 0 'min-wavelength reange given by the detector specs
   Public max_wavelength_Detector As Integer = 0 'max-wavelength reange given by the detector specs
-  Public DetectorSensitivityMultplier As Double
+  Public DetectorSensitivityMultiplier As Double
   Public Units As Integer 'stores which unit will be displayed (radian et al)
 #End Region
 #End Region

@@ -1,6 +1,6 @@
 Public Class FRM_Preferences
 
-    Private Sub FRM_Einstellungen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FRM_Preferences_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'language
         language_change(FRM_Main.language, "PREF")
 
@@ -43,7 +43,7 @@ Public Class FRM_Preferences
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Set_Cancel.Click
+    Private Sub BTN_Set_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Set_Cancel.Click
         Me.Close()
 
     End Sub
@@ -133,7 +133,7 @@ Public Class FRM_Preferences
     End Sub
 
 
-    Private Sub Txt_repeat_xwidth_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_repeat_xwidth.KeyPress
+    Private Sub Txt_repeat_xwidth_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_repeat_xwidth.KeyPress
 
 
         If (e.KeyChar <> ChrW(Keys.Back)) AndAlso (e.KeyChar <> "."c) AndAlso (Not IsNumeric(e.KeyChar) _

@@ -578,7 +578,7 @@ Module MOD_Communication
     Public Sub Return_OPMInfo(ByVal Info As String)
         ' Every info line resets the multiplier to 1. Return_LambdaCorrection therefore uses 1
         ' unless the latest info line was a Detector line carrying a sensitivity code.
-        FRM_Main.DetectorSensitivityMultplier = 1
+        FRM_Main.DetectorSensitivityMultiplier = 1
 
 
         If Left(Info, 3) = "TZA" Then
@@ -615,14 +615,14 @@ Module MOD_Communication
             ' character keeps 1.
             If Asc(Mid(Info, 10, 1)) >= 85 And Asc(Mid(Info, 10, 1)) <= 90 Then
                 If Asc(Mid(Info, 11, 1)) >= 65 And Asc(Mid(Info, 11, 1)) <= 90 Then
-                    FRM_Main.DetectorSensitivityMultplier = Math.Pow(10, Asc(Mid(Info, 11, 1)) - 64)
+                    FRM_Main.DetectorSensitivityMultiplier = Math.Pow(10, Asc(Mid(Info, 11, 1)) - 64)
                 End If
                 If Asc(Mid(Info, 11, 1)) >= 48 And Asc(Mid(Info, 11, 1)) <= 57 Then
-                    FRM_Main.DetectorSensitivityMultplier = Math.Pow(10, -(Asc(Mid(Info, 11, 1)) - 48))
+                    FRM_Main.DetectorSensitivityMultiplier = Math.Pow(10, -(Asc(Mid(Info, 11, 1)) - 48))
                 End If
             End If
 
-            FRM_Main.check_minmax_wavelenth()
+            FRM_Main.check_minmax_wavelength()
 
         End If
 
@@ -635,7 +635,7 @@ Module MOD_Communication
         Correction = Mid(Correction, 4, 5)
 
         Correction_factor = FRM_Main.double_parser(Correction)
-        Correction_factor = Correction_factor * FRM_Main.DetectorSensitivityMultplier
+        Correction_factor = Correction_factor * FRM_Main.DetectorSensitivityMultiplier
 
         break = False
 

@@ -126,7 +126,7 @@ Public Class FileTests
         If Directory.Exists(pdf) Then Directory.Delete(pdf, True)
         Program.AnswerFileDialog(Sub() Program.Main.DruckenToolStripMenuItem.PerformClick(), Nothing)
         Program.WaitFor(Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf).Length = 1, "the printed PDF", 60)
-        Program.AnswerFileDialog(Sub() Program.Main.DruckvorschauToolStripMenuItem.PerformClick(), Nothing)
+        Program.AnswerFileDialog(Sub() Program.Main.SeiteEinrichtenToolStripMenuItem.PerformClick(), Nothing)
         Dim preview As IAsyncResult = Program.Main.BeginInvoke(New Action(Sub() Program.Main.SeitenansichtToolStripMenuItem.PerformClick()))
         Program.WaitFor(Function() Application.OpenForms.OfType(Of PrintPreviewDialog)().Any(), "the print preview")
         Program.Ui(Sub() Application.OpenForms.OfType(Of PrintPreviewDialog)().First().Close())

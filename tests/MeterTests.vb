@@ -77,13 +77,13 @@ Public Class MeterTests
         Program.Ui(Sub()
                        Program.Main.WavelengthToolStripTextBox.Text = "0650"
                        Program.Main.max_wavelength_Detector = 0
-                       Program.Main.check_minmax_wavelenth()
+                       Program.Main.check_minmax_wavelength()
                    End Sub)
         Assert.IsNull(Program.CloseMessage(), "an upper limit of 0 is no limit")
         Assert.AreEqual("0650", Program.Ui(Function() Program.Main.WavelengthToolStripTextBox.Text))
         Program.Ui(Sub()
                        Program.Main.max_wavelength_Detector = detector
-                       Program.Main.check_minmax_wavelenth()
+                       Program.Main.check_minmax_wavelength()
                    End Sub)
     End Sub
 

@@ -56,7 +56,7 @@ Public Class ViewTests
         Assert.AreEqual(stopped, Program.Ui(Function() Program.Points().Count), "Stop halts")
         Program.Ui(Sub() Program.Main.ClearGraphToolStripButton.PerformClick())
         Assert.AreEqual(0, Program.Ui(Function() Program.Points().Count), "Clear empties")
-        Program.Ui(Sub() Program.Main.WiederholuToolStripMenuItem.PerformClick())
+        Program.Ui(Sub() Program.Main.WiederholungToolStripMenuItem.PerformClick())
         Program.WaitFor(Function() Program.Points().Count >= 45, "a full repeat width")
         Program.WaitFor(Function() Program.Points().Count < 10, "the repeat clear")
         Assert.AreEqual(50.0, Program.Ui(Function() Axis().Max))
