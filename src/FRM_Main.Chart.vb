@@ -90,8 +90,7 @@ Partial Public Class FRM_Main
         AutogainToolStripMenuItem.Checked = True
         grey_out(0)
         Dim Loopcounter As Integer
-        ' Filter_array is declared without bounds, so it must already have at least 6 rows and 204
-        ' columns here, or this loop throws.
+        ' Filter_array is declared with rows 0 to 6 and columns 0 to 204, so this loop stays inside it.
         For Loopcounter = 0 To 203
             Filter_array(0, Loopcounter) = 1
             Filter_array(1, Loopcounter) = 0
@@ -305,8 +304,7 @@ Partial Public Class FRM_Main
         ' set load and size of the zedgraphcontrol
         ' normale Anwendung
         ' zentriere das Fenster unten rechts
-        Dim grafic_position As System.Drawing.Point = New System.Drawing.Point(10, 52)
-        zg1.Location = grafic_position
+        zg1.Location = New System.Drawing.Point(10, 52)
         ' Angepasste richtige groesse
         zg1.Size = New Size(Me.ClientRectangle.Width - 20, Me.ClientRectangle.Height - ToolStrip1.Height - 60)
     End Sub

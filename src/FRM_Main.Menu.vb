@@ -169,7 +169,6 @@ ERROR_TRAP:
         Dim input_string As String
         Dim counter As Integer
         Dim oCurveList As IPointListEdit
-        Dim substring As String
         Dim pointer As Integer
         Dim s As Double
         Dim oScale As ZedGraph.Scale
@@ -213,7 +212,6 @@ ERROR_TRAP:
                 For counter = 0 To StringCount(input_string, ";", StringComparison.Ordinal)
                     pointer = InStr(input_string, ";")
                     If pointer > 1 Then
-                        substring = Microsoft.VisualBasic.Left(input_string, pointer - 1)
                         oCurveList.Add(counter, double_parser(Microsoft.VisualBasic.Left(input_string, pointer - 1)))
                         input_string = Microsoft.VisualBasic.Right(input_string, Microsoft.VisualBasic.Len(input_string) - pointer)
                     End If

@@ -61,19 +61,16 @@ Module MOD_Communication
                 Do 'start of Opening status
                     ERR_Status = True 'for open Try
 
-                    Dim [return] As Integer
-                    Dim description_opm150 As String = "OPM150"
                     ' Flag 2 opens by description, so the device description must equal "OPM150"
                     ' exactly.
-                    FT_Status = FT_OpenByDescription(description_opm150, 2, FT_Handle)
+                    FT_Status = FT_OpenByDescription("OPM150", 2, FT_Handle)
                     If FT_Status <> FT_OK Then
                         LED = 1
                         Status = 0
                     End If
 
                     If FT_Status = FT_OK Then
-                        [return] = FT_SetBaudRate(FT_Handle, 115200)
-                        If [return] <> FT_OK Then
+                        If FT_SetBaudRate(FT_Handle, 115200) <> FT_OK Then
                             Status = 1
                             LED = 1
                             CloseDevice()
@@ -175,7 +172,6 @@ Module MOD_Communication
         ' "$T" goes out before the handle is closed.
         Send_Device("$T")
 
-        Dim Device_Error As Boolean
         Dim LED As Integer
         Dim Status As Integer
 
@@ -187,10 +183,6 @@ Module MOD_Communication
             LED = 1
         End If
 
-        If Device_Error Then
-            Status = 7
-            LED = 1
-        End If
         ' This makes OpenDevice reopen on its next pass.
         ERR_Status = True
 
@@ -474,7 +466,7 @@ Module MOD_Communication
         End If
         ' unit in Watt
 
-        device_power = device_power * 1 / (Correction_factor * filter_value_sum)
+        device_power = device_power / (Correction_factor * filter_value_sum)
 
         If unitprefix = "nW" Or unitprefix = "nA" Then device_power = device_power
 
@@ -512,7 +504,7 @@ Module MOD_Communication
         End If
 
         If FRM_Main.zg1.Visible Then
-            FRM_Main.redraw_graph(CDbl(device_power))
+            FRM_Main.redraw_graph(device_power)
         End If
 
         If FRM_Main.lbl_powerdisplay.Visible Then
@@ -563,7 +555,7 @@ Module MOD_Communication
                 Else
                     FRM_Main.lbl_powerdisplay.Text = "  "
                 End If
-                FRM_Main.lbl_powerdisplay.Text += "" & ChrW(&H221E) & " " & measure_unit
+                FRM_Main.lbl_powerdisplay.Text += ChrW(&H221E) & " " & measure_unit
 
                 FRM_Main.SetSize_LCD()
             Else
