@@ -1,6 +1,6 @@
 Imports System.Threading
 
-''' <summary>Job 21, run last (the other fixtures carry Order): File > Exit ends the program.</summary>
+''' <summary>Run last (the other fixtures carry Order): File > Exit ends the program.</summary>
 Public Class ExitTests
 
     <Test>

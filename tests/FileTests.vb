@@ -1,7 +1,7 @@
 Imports System.Threading
 Imports ZedGraph
 
-''' <summary>Jobs 9 to 12: filter curves, saving and opening measurements, chart output.</summary>
+''' <summary>Filter curves, saving and opening measurements, chart output.</summary>
 <Order(1)>
 Public Class FileTests
     Private Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "opm150-test-files")

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Threading
 Imports Microsoft.Win32
 
-''' <summary>Jobs 2 to 5, 18 and 19: the meter's replies as the running program handles them.</summary>
+''' <summary>The meter's replies as the running program handles them.</summary>
 <Order(1)>
 Public Class MeterTests
 

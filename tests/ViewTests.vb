@@ -3,7 +3,7 @@ Imports System.Threading
 Imports Microsoft.Win32
 Imports ZedGraph
 
-''' <summary>Jobs 6 to 8 and 13 to 17, 20: acquisition modes, readout, averaging, preferences, chart menu.</summary>
+''' <summary>Acquisition modes, readout, averaging, preferences, chart menu.</summary>
 <Order(1)>
 Public Class ViewTests
 
